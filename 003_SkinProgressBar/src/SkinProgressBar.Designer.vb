@@ -1,0 +1,11 @@
+Partial Public Class SkinProgressBar
+    Inherits System.Windows.Forms.PictureBox
+
+    Private Sub InitializeComponent()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+    End Sub
+
+End Class

@@ -1,0 +1,87 @@
+Public Class frmSkins
+
+    Private Sub butAbort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butAbort.Click
+        Me.Close()
+    End Sub
+
+    Private Sub butApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butApply.Click
+        NowLoadSkin()
+    End Sub
+
+    Private Sub lstSkinnames_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSkinnames.DoubleClick
+        NowLoadSkin()
+    End Sub
+
+    ''' <summary>
+    ''' Holds one entry per list item in the same order, so the list index selects the skin here.
+    ''' </summary>
+    Dim SkinList As List(Of askin.sSkinInfos)
+
+    Private Sub frmSkins_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim DirsDir As New IO.DirectoryInfo(acore.AppPath & "\skins")
+        Dim CurrentItem As IO.DirectoryInfo
+        Dim CurrentName As String
+        Dim SkinInfos As askin.sSkinInfos
+
+        SkinList = New List(Of askin.sSkinInfos)
+
+        For Each CurrentItem In DirsDir.GetDirectories
+            SkinInfos = New askin.sSkinInfos
+            CurrentName = CurrentItem.Name
+            SkinInfos = askin.GetSkinInfos(acore.AppPath & "\skins\" & CurrentName & "\skin.xml")
+            If SkinInfos.Title = "" Then SkinInfos.Title = CurrentName
+            ' Preview and apply both derive the skin folder from InfoFile.
+            If SkinInfos.InfoFile = "" Then SkinInfos.InfoFile = acore.AppPath & "\skins\" & CurrentName & "\skin.xml"
+            Me.lstSkinnames.Items.Add(SkinInfos.Title)
+            SkinList.Add(SkinInfos)
+        Next
+
+        ' Throws when the skins folder has no subfolders. Otherwise it raises
+        ' SelectedIndexChanged, which fills the preview for the first skin.
+        Me.lstSkinnames.SelectedIndex = 0
+
+    End Sub
+
+    Private Sub lstSkinnames_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSkinnames.SelectedIndexChanged
+        If Me.lstSkinnames.SelectedIndex > -1 Then
+            Dim Infos As askin.sSkinInfos = SkinList(Me.lstSkinnames.SelectedIndex)
+            Dim CurrentPath As String = ahelp.GetPath(Infos.InfoFile, False)
+            Try
+                If Infos.PreviewPicture > "" Then
+                    Me.picPreview.Image = New Bitmap(CurrentPath & Infos.PreviewPicture)
+                    ' The box takes the image size first, because centring uses the box size.
+                    Me.picPreview.Width = Me.picPreview.Image.Width
+                    Me.picPreview.Height = Me.picPreview.Image.Height
+                    UpdateControlPositions()
+                Else
+                    Me.picPreview.Image = Nothing
+                End If
+
+                ' This is skipped when the bitmap fails to load, so the previous skin's text
+                ' stays.
+                Me.lblAuthor.Text = Infos.Author
+                Me.lblInfo.Text = Infos.Info
+            Catch ex As Exception
+
+            End Try
+        End If
+    End Sub
+
+
+    Private Sub NowLoadSkin()
+        Dim CurrentPath As String = SkinList(Me.lstSkinnames.SelectedIndex).InfoFile
+        CurrentPath = ahelp.GetPath(My.Computer.FileSystem.GetParentPath(CurrentPath), True)
+        askin.ExecScriptCommand("LoadSkin(" & CurrentPath & ")", Me)
+    End Sub
+
+    Private Sub frmSkins_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+        UpdateControlPositions()
+    End Sub
+
+    Private Sub UpdateControlPositions()
+        ' Example: a 490x209 panel and a 305x54 picture give (92, 78), because CInt rounds 92.5
+        ' and 77.5 to even. A larger picture gets negative coordinates.
+        Me.picPreview.Location = New Point(CInt((Me.panPreview.Width / 2) - (Me.picPreview.Width / 2)), CInt((Me.panPreview.Height / 2) - (Me.picPreview.Height / 2)))
+    End Sub
+
+End Class
