@@ -722,7 +722,7 @@ Module askin
 
             Case "END"
 
-                Shutdown()
+                acore.Shutdown()
                 Exit Function
 
             Case "QUICKPLAY"
@@ -1238,12 +1238,12 @@ Module askin
 
     End Function
 
-    Private Sub Button_Event_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
-        SkinEvent_Click(sender, e)
+    Private Sub Button_Event_Click(ByVal sender As Object, ByVal e As EventArgs)
+        SkinEvent_Click(sender, If(TryCast(e, MouseEventArgs), New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)))
     End Sub
 
-    Private Sub SkinButton_Event_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
-        SkinEvent_Click(sender, e)
+    Private Sub SkinButton_Event_Click(ByVal sender As Object, ByVal e As EventArgs)
+        SkinEvent_Click(sender, If(TryCast(e, MouseEventArgs), New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0)))
     End Sub
 
     Private Sub SkinPicture_Event_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
