@@ -1,0 +1,57 @@
+Imports System.IO
+Imports System.Text
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared set-up for the tests: acore's state as acore.Start builds it, without timers or forms,
+''' and small WAV files (8 kHz, mono, 8 bit) with INAM/IART tags.
+''' </summary>
+Friend Module TestSupport
+
+    Public Function NewCore() As String
+        Dim tDir As String = Path.Combine(Path.GetTempPath(), "audia7test_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(tDir)
+        acore.AppPath = tDir
+        afi.Start()
+        acore.Media = New List(Of acore.sMedium)
+        acore.Portables = New List(Of acore.sPortable)
+        acore.Favorits = New List(Of acore.sFavorit)
+        acore.Playlist = Nothing
+        acore.Playlist.CurMediumIndex = -1
+        acore.Playlist.CurMediumID = -1
+        acore.Playlist.colMediaIDs = New List(Of Integer)
+        acore.Rnd = New Random(1)
+        acore.RepeatPlaylist = False
+        acore.RepeatMedium = False
+        acore.RandomMode = False
+        acore.IntroMode = False
+        Return tDir
+    End Function
+
+    Public Function MakeWav(ByVal FileName As String, ByVal LengthMs As Integer, Optional ByVal Title As String = "", Optional ByVal Artist As String = "") As String
+        Dim tInfo As New MemoryStream()
+        For Each tChunk In {New String() {"INAM", Title}, New String() {"IART", Artist}}
+            If tChunk(1) = "" Then Continue For
+            Dim tText() As Byte = Encoding.ASCII.GetBytes(tChunk(1) & Chr(0))
+            tInfo.Write(Encoding.ASCII.GetBytes(tChunk(0)), 0, 4)
+            tInfo.Write(BitConverter.GetBytes(tText.Length), 0, 4)
+            tInfo.Write(tText, 0, tText.Length)
+            If tText.Length Mod 2 = 1 Then tInfo.WriteByte(0)
+        Next
+        Using w As New BinaryWriter(File.Create(FileName))
+            Dim tData As Integer = LengthMs * 8
+            w.Write(Encoding.ASCII.GetBytes("RIFF")) : w.Write(CInt(36 + tData + 12 + tInfo.Length)) : w.Write(Encoding.ASCII.GetBytes("WAVE"))
+            w.Write(Encoding.ASCII.GetBytes("fmt ")) : w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(8000) : w.Write(CShort(1)) : w.Write(CShort(8))
+            w.Write(Encoding.ASCII.GetBytes("LIST")) : w.Write(CInt(4 + tInfo.Length)) : w.Write(Encoding.ASCII.GetBytes("INFO")) : w.Write(tInfo.ToArray())
+            w.Write(Encoding.ASCII.GetBytes("data")) : w.Write(tData) : w.Write(New Byte(tData - 1) {})
+        End Using
+        Return FileName
+    End Function
+
+    ''' <summary>One tick of acore's MainTimer, as the timer would run it.</summary>
+    Public Sub MainTimerTick()
+        GetType(acore).GetMethod("MainTimer_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {Nothing, EventArgs.Empty})
+    End Sub
+
+End Module
