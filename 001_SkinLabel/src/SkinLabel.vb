@@ -7,6 +7,7 @@ Partial Public Class SkinLabel
     Public Delegate Sub TextDblClickDelegate(ByVal sender As Object, ByVal e As System.EventArgs)
     Public Delegate Sub TextMouseDblClickDelegate(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     Public Delegate Sub ForceBGRefreshDelegate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Delegate Sub HoveringDelegate(ByVal sender As Object, ByVal e As System.EventArgs)
 
     Public Const Version As String = "0.7"
 
@@ -29,6 +30,7 @@ Partial Public Class SkinLabel
     Public Event TextDblClick As TextDblClickDelegate
     Public Event TextMouseDblClick As TextMouseDblClickDelegate
     Public Event ForceBGRefresh As ForceBGRefreshDelegate
+    Public Event Hovering As HoveringDelegate
 
     Public Sub New()
         ' SupportsTransparentBackColor must be set before BackColor becomes Transparent, or the
@@ -46,6 +48,8 @@ Partial Public Class SkinLabel
         myLabel.Text = ""
         myLabel.Font = myFont
         Me.Controls.Add(myLabel)
+        ' The label covers most of the control, so resting on it counts as hovering too.
+        AddHandler myLabel.MouseHover, AddressOf SkinLabel_MouseHover
 
         TickerTimer = New Timer
         ' This timer raises Tick on the UI thread, so the label can be moved directly.
@@ -83,6 +87,10 @@ Partial Public Class SkinLabel
     Private Sub SkinLabel_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
         RaiseEvent TextClick(Me, e)
         RaiseEvent TextMouseClick(Me, e)
+    End Sub
+
+    Private Sub SkinLabel_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseHover
+        RaiseEvent Hovering(Me, e)
     End Sub
 
     <Browsable(True)> _

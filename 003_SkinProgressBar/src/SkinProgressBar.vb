@@ -44,6 +44,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         If mySmoothMoveEnabled And IsMouseDown Then
             CalculateChange(New Point(e.X, e.Y), True)
         End If
+        ' The knob shows its hovered picture while the mouse is over it.
+        Dim Hovered As Boolean = myShowButton And myHasButton AndAlso New Rectangle(myButtonPosition, myBMButtonNormal.Size).Contains(e.Location)
+        If Not Hovered = myButtonHovered Then myButtonHovered = Hovered : InvalidateMe()
     End Sub
 
     Private Sub SkinProgressBar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
@@ -55,6 +58,38 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
 
         If mySmoothMoveEnabled = True Then CalculateChange(New Point(e.X, e.Y))
 
+    End Sub
+
+    Private Sub SkinProgressBar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+        If myButtonHovered Then myButtonHovered = False : InvalidateMe()
+    End Sub
+
+    Private Sub SkinProgressBar_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        ' The point of myProgress on the line from MinPosition to MaxPosition, mapped as in
+        ' CalculateChange: 0 lies at MinPosition in horizontal mode and at MaxPosition (bottom) in
+        ' vertical mode; Reversed swaps the ends.
+        Dim Share As Single = myProgress / 100
+        If (myMode = eMode.eHorizontal) = myReversed Then Share = 1 - Share
+        Dim Pos As New Point(myMinPosition.X + CInt(Share * (myMaxPosition.X - myMinPosition.X)), myMinPosition.Y + CInt(Share * (myMaxPosition.Y - myMinPosition.Y)))
+        ' The bar shows only between the 0 end and that point.
+        Dim BarRect As Rectangle
+        If myMode = eMode.eHorizontal Then
+            BarRect = Rectangle.FromLTRB(If(myReversed, Pos.X, myMinPosition.X), 0, If(myReversed, myMaxPosition.X, Pos.X), Me.Height)
+        Else
+            BarRect = Rectangle.FromLTRB(0, If(myReversed, myMinPosition.Y, Pos.Y), Me.Width, If(myReversed, Pos.Y, myMaxPosition.Y))
+        End If
+
+        With e.Graphics
+            If myPictureBackground <> "" Then .DrawImage(myBMBackground, 0, 0)
+            If myPictureBar <> "" Then .DrawImage(myBMBar, BarRect, BarRect, GraphicsUnit.Pixel)
+            If myPictureForeground <> "" Then .DrawImage(myBMForeground, 0, 0)
+            ' The knob is centred on the point.
+            If myShowButton And myHasButton Then
+                Dim Knob As Bitmap = If(myButtonHovered And myPictureButtonHovered <> "", myBMButtonHovered, myBMButtonNormal)
+                myButtonPosition = New Point(Pos.X - Knob.Width \ 2, Pos.Y - Knob.Height \ 2)
+                .DrawImage(Knob, myButtonPosition)
+            End If
+        End With
     End Sub
 
     Private Sub CalculateChange(ByVal Pos As Point, Optional ByVal RaiseEventChangeSmoothed As Boolean = False)
@@ -376,7 +411,7 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
     Private myBMButtonHovered As Bitmap
     Private myProgress As Single
     Private myValue As Single
-    Private myVisualStep As Single
+    Private myVisualStep As Single = -1
     Private myTColor As Color
     Private myUseTColor As Boolean
     Private myIsChangeable As Boolean

@@ -563,7 +563,6 @@ Public Class SkinButton
 #End Region
 
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
-        MsgBox(AutoSize)
     End Sub
 
 
