@@ -870,7 +870,7 @@ Module acore
                 myLine = s.ReadLine()
                 If IsNothing(myLine) Then Exit Do
 
-                If strContains(myLine, "/", CompareMethod.Text) And Not strContains(myLine, "//", CompareMethod.Text) Then
+                If strContains(myLine, "/", CompareMethod.Text) And Not strContains(myLine, "//", CompareMethod.Text) And IO.Path.DirectorySeparatorChar <> "/" Then
                     s.Close()
                     Return False
                 End If
@@ -1110,7 +1110,7 @@ Module acore
                     If tLocation.ToLower.StartsWith("file:///") Then
                         'Windows Kodierte Adresse konvertieren
                         tLocation = Mid(tLocation, 9)
-                        tLocation = Replace(tLocation, "/", "\")
+                        tLocation = Replace(tLocation, "/", IO.Path.DirectorySeparatorChar)
                         tLocation = Replace(tLocation, "%20", " ")
                     End If
 
@@ -1347,7 +1347,7 @@ Module acore
             For Each Portable In Portables
                 UpdateGUI = False
                 For Each CurDrive In IO.DriveInfo.GetDrives()
-                    If CurDrive.Name.ToUpper = Portable.Drive Then
+                    If CurDrive.Name.ToUpper = Portable.Drive.ToUpper Then
                         UpdateGUI = True
                         Exit For
                     End If
@@ -1379,9 +1379,9 @@ Module acore
                 If UpdateGUI = False Then
                     PortablesUpdate = True
                     Dim tPortable As New sPortable
-                    tPortable.Drive = CurDrive.Name.ToUpper
+                    tPortable.Drive = CurDrive.Name
 
-                    If My.Computer.FileSystem.FileExists(CurDrive.Name & PortableSettingsFilename) = False Then
+                    If My.Computer.FileSystem.FileExists(IO.Path.Combine(CurDrive.Name, PortableSettingsFilename)) = False Then
                         'Portablen Datenträger bisher unbekannt, nachfragen ob Deteckt werden soll
                         tPortable.Name = CurDrive.VolumeLabel
                         If MsgBox(Loc("Soll der folgende portable Datenträger von Audia verwaltet werden?") & vbCr & vbCr & CurDrive.Name & vbCr & "(" & CurDrive.VolumeLabel & ")", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Loc("Portabler Datenträger entdeckt")) = MsgBoxResult.Yes Then
@@ -1392,10 +1392,10 @@ Module acore
                             tPortable.Enabled = False
                         End If
 
-                        SetPortableSettings(CurDrive.Name & PortableSettingsFilename, tPortable.Name, tPortable.Enabled)
+                        SetPortableSettings(IO.Path.Combine(CurDrive.Name, PortableSettingsFilename), tPortable.Name, tPortable.Enabled)
                     Else
                         'Portablen Datenträger kennen -> Einstellungen auslesen
-                        GetPortableSettings(CurDrive.Name & PortableSettingsFilename, tPortable.Name, tPortable.Enabled)
+                        GetPortableSettings(IO.Path.Combine(CurDrive.Name, PortableSettingsFilename), tPortable.Name, tPortable.Enabled)
                         NewDrive = True
                         If GUIReady Then ShowNotify(tPortable.Name & " " & Loc("angeschlossen."))
                     End If
@@ -1527,7 +1527,7 @@ Module acore
         If tIsPlaying And PlayCur Then StopPlaying()
 
         Playlist.colMediaIDs.RemoveAt(PlaylistPosition - 1)
-        If Playlist.CurMediumIndex > (Playlist.colMediaIDs.Count - 1) Then
+        If Playlist.CurMediumIndex > (PlaylistPosition - 1) Or Playlist.CurMediumIndex > (Playlist.colMediaIDs.Count - 1) Then
             Playlist.CurMediumIndex -= 1
         End If
 
@@ -1905,7 +1905,7 @@ Module acore
         If MediumID <> IsVoid Then
             Dim tMedium As sMedium = Media(MediumID)
             If IsURL(tMedium.Filename) = False Then
-                Process.Start(GetPath(Media(MediumID).Filename, False))
+                If IO.Path.DirectorySeparatorChar = "/" Then Process.Start("xdg-open", """" & GetPath(Media(MediumID).Filename, False) & """") Else Process.Start(GetPath(Media(MediumID).Filename, False))
                 Threading.Thread.Sleep(350)
                 SendKeys.Send(Media(MediumID).FileTitle)
                 Return True
@@ -1924,6 +1924,7 @@ Module acore
                 Founds += 1
             End If
         Next
+        If Playlist.CurMediumID = -1 And Founds > 0 Then PlaylistGoTo(1, False, True)
         UpdateGUI(False, False, True)
 
         Return Founds

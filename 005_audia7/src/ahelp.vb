@@ -12,7 +12,6 @@ Module ahelp
     Public Const StandardSeparator = "|"
 
     Public KeyStates As New List(Of sKeyState)
-    Public Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Long) As Integer
 
     ''' <summary>
     ''' Returns the text between the first StartChar and the last EndChar after it, for example
@@ -114,7 +113,7 @@ Module ahelp
     Public Function GetPath(ByVal Filename As String, Optional ByVal ReturnFilePart As Boolean = False) As String
         If Filename = "" Then Return ""
 
-        Dim pos As Integer = InStrRev(Filename, "\")
+        Dim pos As Integer = Max(InStrRev(Filename, "\"), InStrRev(Filename, IO.Path.DirectorySeparatorChar))
         If pos > 0 Then
             If ReturnFilePart = False Then
                 Return Left(Filename, pos)
@@ -239,7 +238,7 @@ Module ahelp
     Public Function IsPermanent(ByVal Path As String) As Boolean
         If Len(Path) < 3 Then Return False
 
-        Dim Drive = Left(Path, 3)
+        Dim Drive = IO.Path.GetPathRoot(Path)
         For Each MyDrive As DriveInfo In DriveInfo.GetDrives()
             If MyDrive.Name.ToUpper = Drive Then
                 Return (MyDrive.DriveType = DriveType.Fixed)

@@ -682,8 +682,10 @@ Module askin
 
                 FileName = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
 
-                ' Only URLs or .htm files are passed to the shell.
-                If IsURL(FileName) Or GetFilenameExtension(FileName).ToLower = "htm" Then Process.Start(FileName)
+                ' Only URLs or .htm files are passed to the shell; Mono's Process.Start no longer hands them to xdg-open.
+                If IsURL(FileName) Or GetFilenameExtension(FileName).ToLower = "htm" Then
+                    If IO.Path.DirectorySeparatorChar = "/" Then Process.Start("xdg-open", """" & FileName & """") Else Process.Start(FileName)
+                End If
 
             Case "SEARCHLIBRARY"
 
@@ -747,7 +749,7 @@ Module askin
                     If Not Playlist.CurMediumID = -1 Then PlayMedium_ByPlaylistPosition(Playlist.CurMediumIndex + 1)
                 Else
                     ObjectID = Val(FileName)
-                    If Not (ObjectID < 0 Or ObjectID > Playlist.colMediaIDs.Count Or Playlist.colMediaIDs.Count = 0) Then PlayMedium_ByPlaylistPosition(ObjectID)
+                    If Not (ObjectID < 1 Or ObjectID > Playlist.colMediaIDs.Count Or Playlist.colMediaIDs.Count = 0) Then PlayMedium_ByPlaylistPosition(ObjectID)
                 End If
 
             Case "PAUSE"
@@ -773,7 +775,7 @@ Module askin
 
             Case "SHOWHELP"
                 ' This goes through GoToWeblink so the .htm check applies to the help file.
-                ExecScriptCommand("GoToWeblink(" & AppPath & "\localized\" & Language & "\help\index.htm)")
+                ExecScriptCommand("GoToWeblink(" & Replace(AppPath & "\localized\" & Language & "\help\index.htm", "\", IO.Path.DirectorySeparatorChar) & ")")
 
             Case "SHOWCONSOLE"
                 frmConsole.Show()
@@ -984,9 +986,9 @@ Module askin
 
                                     If Not CurPlayLen = -1 Then
                                         ' The play length is taken as minutes here. For example, 4
-                                        ' gives "00:04:00", which ShortTime shows as "00:04".
+                                        ' gives "00:04:00", shown as hours and minutes "00:04".
                                         Dim DurationSpaceTime = New TimeSpan(0, CurPlayLen, 0)
-                                        CurPlayLenString = " [" & FormatDateTime(CDate(DurationSpaceTime.ToString), DateFormat.ShortTime) & "]"
+                                        CurPlayLenString = " [" & Format(Int(DurationSpaceTime.TotalHours), "00") & ":" & Format(DurationSpaceTime.Minutes, "00") & "]"
                                     End If
 
                                     CurProp = (Playlist.CurMediumIndex + 1).ToString & ". " & Media(Playlist.CurMediumID).GetBestTitle() & CurPlayLenString
@@ -1077,15 +1079,15 @@ Module askin
 
         Dim Cnt As Integer
 
+        ' The loop runs backwards because items are removed. Only items with a non-empty Tag,
+        ' the favourites added below, are removed; fixed entries with an empty Tag stay.
+        For Cnt = frmMenu.menMenuFavorits.DropDownItems.Count - 1 To 0 Step -1
+            If Not frmMenu.menMenuFavorits.DropDownItems(Cnt).Tag = "" Then frmMenu.menMenuFavorits.DropDownItems.Remove(frmMenu.menMenuFavorits.DropDownItems(Cnt))
+        Next
+
         If Not Favorits.Count = 0 Then
 
             frmMenu.menSeparatorFavorits.Visible = True
-
-            ' The loop runs backwards because items are removed. Only items with a non-empty Tag,
-            ' the favourites added below, are removed; fixed entries with an empty Tag stay.
-            For Cnt = frmMenu.menMenuFavorits.DropDownItems.Count - 1 To 0 Step -1
-                If Not frmMenu.menMenuFavorits.DropDownItems(Cnt).Tag = "" Then frmMenu.menMenuFavorits.DropDownItems.Remove(frmMenu.menMenuFavorits.DropDownItems(Cnt))
-            Next
 
             For Cnt = 0 To Favorits.Count - 1
                 Dim SkinMenuItem As New ToolStripMenuItem
@@ -1099,8 +1101,7 @@ Module askin
 
         Else
 
-            ' With no favourites only the separator is hidden; existing items are not removed
-            ' here.
+            ' With no favourites only the separator is hidden.
             frmMenu.menSeparatorFavorits.Visible = False
 
         End If
@@ -1304,8 +1305,11 @@ Module askin
     End Sub
 
     Public Sub menUsePortable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Xor True inverts Use for the check mark.
-        sender.Checked = Portables.Item(sender.tag).Use Xor True ' Tag der Portable besitzt den gleichen Index wie in Portables
+        ' Xor True inverts Use; the check mark shows the new value.
+        Dim tPortable As sPortable = Portables.Item(sender.tag) ' Tag der Portable besitzt den gleichen Index wie in Portables
+        tPortable.Use = tPortable.Use Xor True
+        Portables.Item(sender.tag) = tPortable
+        sender.Checked = tPortable.Use
     End Sub
 
     Public Sub menFavorit_Click(ByVal sender As Object, ByVal e As EventArgs)

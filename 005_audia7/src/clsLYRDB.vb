@@ -62,7 +62,7 @@ Public Class clsLYRDB
 		sItemEndPos = InStr(sData, "<!--")
 		If sItemEndPos > 0 Then sData = Left(sData, sItemEndPos - 1)
 
-		sData = Trim(sData)
+		sData = CrLfTrim(sData)
 
 		' A reply starting with "error:" goes back through LastError and counts as zero hits.
 		' lItem keeps whatever the previous lookup left in it.
@@ -219,6 +219,8 @@ Public Class clsLYRDB
 
 		Catch ex As Exception
 			Return False
+		Finally
+			If oResp IsNot Nothing Then oResp.Close()
 		End Try
 
 		Return True

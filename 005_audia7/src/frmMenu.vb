@@ -137,7 +137,7 @@ Public Class frmMenu
         For Each Portable As acore.sPortable In acore.Portables
             With Portable
                 If .Use Then
-                    System.Diagnostics.Process.Start(.Drive)
+                    If IO.Path.DirectorySeparatorChar = "/" Then System.Diagnostics.Process.Start("xdg-open", """" & .Drive & """") Else System.Diagnostics.Process.Start(.Drive)
                 End If
             End With
         Next
@@ -196,7 +196,7 @@ Public Class frmMenu
                                 ' OperationCanceledException. That catch must stay before the
                                 ' general one, or the cancel would be logged and copying would
                                 ' carry on.
-                                My.Computer.FileSystem.CopyFile(acore.Media(acore.Playlist.colMediaIDs(i)).Filename, .Drive & ahelp.GetPath(acore.Media(acore.Playlist.colMediaIDs(i)).Filename, True), Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
+                                Microsoft.VisualBasic.FileIO.FileSystem.CopyFile(acore.Media(acore.Playlist.colMediaIDs(i)).Filename, IO.Path.Combine(.Drive, ahelp.GetPath(acore.Media(acore.Playlist.colMediaIDs(i)).Filename, True)), Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                             Catch OfTheUser As OperationCanceledException
                                 ' A user cancel stops copying to this drive and all remaining
                                 ' drives.
@@ -318,7 +318,7 @@ Public Class frmMenu
                 End If
             Next
 
-            acore.ShowNotify(acore.Loc("Analyse abgeschlossen." & vbCr), 5)
+            acore.ShowNotify(acore.Loc("Analyse abgeschlossen." & vbCr) & newIDcount.ToString & " " & acore.Loc("neue Medien"), 5)
             Debug.Print("end searching directory: " & Now.ToString & ":" & Now.Millisecond.ToString)
         Catch ex As Exception
             acore.Log("Global", acore.Loc("Fehler beim Durchsuchen eines Ordners.") & " (" & path & ")", True)

@@ -12,10 +12,10 @@ Public Class frmPlaylist
 
             ' A PlayLen of -1 shows "??:??".
             If Not Media(Playlist.colMediaIDs(i)).PlayLen = -1 Then
-                ' PlayLen is rounded and used as minutes, so 3 gives 00:03:00, shown in short time
-                ' as 00:03.
+                ' PlayLen is rounded and used as minutes, so 3 gives 00:03:00, shown as hours and
+                ' minutes as 00:03; 1500 gives 25:00.
                 Dim ptl As New TimeSpan(0, CInt(Media(Playlist.colMediaIDs(i)).PlayLen), 0)
-                lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add(FormatDateTime(CDate(ptl.ToString), DateFormat.ShortTime))
+                lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add(Format(Int(ptl.TotalHours), "00") & ":" & Format(ptl.Minutes, "00"))
             Else
                 lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add("??:??")
             End If

@@ -102,7 +102,7 @@ Public Class frmSongtext
     End Sub
 
     Private Sub ShowLyrics_ByID(ByVal ID As Integer)
-        Dim LyrDbStr As String = Me.LYRDB.ItemID(ID)
+        Dim LyrDbStr As String = Me.LYRDB.LyrdbID(ID)
         Dim LyricText As String = Me.LYRDB.GetLyrdbItem(LyrDbStr)
 
         ' Encoding must come before the <br> replacement, or the tags would be escaped; only CRLF

@@ -1,0 +1,44 @@
+Imports System.Linq
+
+' Der Start (issue 2): der mitgelieferte Standard-Skin (skins/default liegt auch in der Testausgabe) und
+' settings.ini, durch askin.LoadSkin und acore.SaveSettings/LoadSettings.
+Public Class StartTests
+
+    <Fact>
+    Public Sub LoadSkin_RegistersEveryObjectOfTheDefaultSkin()
+        AppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+        Dim LogName As String = AppPath & "\" & LogFile
+        Dim LogStart As Integer = If(IO.File.Exists(LogName), IO.File.ReadAllText(LogName).Length, 0)
+
+        Assert.True(LoadSkin("default"))
+
+        Assert.Equal({"Window:", "SKINLABEL:TITLETICKER", "SKINLABEL:PLAYPOSITION", "SKINPROGRESSBAR:PLAYPOSITION",
+                      "SKINBUTTON:", "SKINBUTTON:COMBINEDPPBUTTON:PLAY", "SKINBUTTON:COMBINEDPPBUTTON:PAUSE", "SKINBUTTON:STOP",
+                      "SKINBUTTON:", "SKINBUTTON:", "SKINBUTTON:", "BUTTON:", "SKINPROGRESSBAR:VOLUME", "SKINPICTURE:"},
+                     SkinObjects.Select(Function(O) O.ObjectType & ":" & O.GUILink))
+        Assert.Equal("ShowInfo()", SkinObjects.Last().ClickEvent)
+        Assert.All(SkinButtons, Sub(B) Assert.True(B.ButtonText <> "" And B.Width > 0))
+        Assert.NotNull(SkinObjects(0).ObjectReference.BackgroundImage)
+        Assert.Equal("Notifier", CurWindowName)
+        Assert.NotNull(CurWindow.BackgroundImage)
+        ' Kein Befehl und kein Bild des Skripts ist fehlgeschlagen
+        Dim LogText As String = IO.File.ReadAllText(LogName).Substring(LogStart)
+        Assert.DoesNotContain("Fehler", LogText)
+        Assert.Contains("Skin wurde geladen. (default)", LogText)
+    End Sub
+
+    <Fact>
+    Public Sub LoadSettings_ReadsWhatSaveSettingsWrote()
+        Dim Dir As String = NewCore()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "skins", "other"))
+        UserVolume = 30 : Skinname = "other" : RepeatPlaylist = True
+        Assert.True(SaveSettings())
+
+        UserVolume = 50 : Skinname = DefaultSkin : RepeatPlaylist = False
+        Assert.True(LoadSettings())
+        Assert.Equal(30.0F, UserVolume)
+        Assert.Equal("other", Skinname)
+        Assert.True(RepeatPlaylist)
+    End Sub
+
+End Class
