@@ -76,9 +76,10 @@ Public Class DialogsTests
         Assert.False(N.Visible)
 
         ExecScriptCommand("ShowInfo()", Nothing)
-        Assert.True(Forms.frmInfo.Visible)
-        Forms.frmInfo.butOk.PerformClick()
-        Assert.False(Forms.frmInfo.Visible)
+        Dim I As frmInfo = Forms.frmInfo
+        Assert.True(I.Visible)
+        I.butOk.PerformClick()
+        Assert.True(I.IsDisposed)
     End Sub
 
     <Fact>

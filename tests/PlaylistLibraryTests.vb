@@ -1,38 +1,18 @@
 Imports System.Linq
 
-' Playlists, media library and skin switching on this host's paths (issue 8): acore set up as acore.Start does,
-' with WAV files, playlists and skins in a temp folder with absolute paths.
+' Playlists, media library and skin switching on this host's paths (issue 8): acore set up as acore.Start does
+' (TestSupport.NewCore), with WAV files, playlists and skins in a temp folder with absolute paths.
 Public Class PlaylistLibraryTests
 
-    Private ReadOnly Dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
-    Private ReadOnly Files As String()
+    Private ReadOnly Dir As String = NewCore()
+    ' Nicht alphabetisch, damit die Reihenfolge zählt; Leerzeichen für die %20 der XSPF
+    Private ReadOnly Files As String() = {MakeWav(IO.Path.Combine(Dir, "b - Zwei.wav"), 10), MakeWav(IO.Path.Combine(Dir, "a - Eins.wav"), 10)}
 
     Public Sub New()
-        AppPath = Dir
-        afi.Start()
-        Media = New List(Of acore.sMedium)
-        Portables = New List(Of acore.sPortable)
-        Favorits = New List(Of acore.sFavorit)
-        Playlist = Nothing
-        Playlist.CurMediumIndex = -1
-        Playlist.CurMediumID = -1
-        Playlist.colMediaIDs = New List(Of Integer)
-        ' Nicht alphabetisch, damit die Reihenfolge zählt; Leerzeichen für die %20 der XSPF
-        Files = {"b - Zwei.wav", "a - Eins.wav"}.Select(Function(N) WriteWav(IO.Path.Combine(Dir, N))).ToArray()
         For Each F In Files
             AddToPlaylist(LoadMedium(F))
         Next
     End Sub
-
-    ' RIFF/WAVE, PCM mono 16 bit 8000 Hz, 4 Samples
-    Private Shared Function WriteWav(ByVal Name As String) As String
-        Using W As New IO.BinaryWriter(IO.File.Create(Name))
-            W.Write("RIFF".ToCharArray()) : W.Write(44) : W.Write("WAVEfmt ".ToCharArray()) : W.Write(16)
-            W.Write(CShort(1)) : W.Write(CShort(1)) : W.Write(8000) : W.Write(16000) : W.Write(CShort(2)) : W.Write(CShort(16))
-            W.Write("data".ToCharArray()) : W.Write(8) : W.Write(New Byte(7) {})
-        End Using
-        Return Name
-    End Function
 
     <Theory, InlineData("m3u"), InlineData("pls"), InlineData("wpl"), InlineData("xspf"), InlineData("txt")>
     Public Sub SavedPlaylistLoadsAgain(ByVal Ext As String)
@@ -55,16 +35,23 @@ Public Class PlaylistLibraryTests
     End Sub
 
     <Fact>
-    Public Sub SkinsDialogLoadsChosenSkin()
+    Public Sub SkinsDialogShowsPreviewAndLoadsChosenSkin()
         For Each S In {DefaultSkin, "zweiter"}
             IO.File.WriteAllText(IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "skins", S)).FullName & "/startup.as", "[STARTUP]" & vbCrLf & "SetWindow(Player)")
         Next
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "skins", "zweiter", "skin.xml"), "<skin><title>Zweiter</title><previewpicture>p.png</previewpicture></skin>")
+        Using B As New Bitmap(4, 3)
+            B.Save(IO.Path.Combine(Dir, "skins", "zweiter", "p.png"), Imaging.ImageFormat.Png)
+        End Using
         askin.Skinname = DefaultSkin
         Using F As New frmSkins
             F.Show()
-            F.lstSkinnames.SelectedItem = "zweiter"
+            F.lstSkinnames.SelectedItem = "Zweiter"
+            Assert.Equal(4, F.picPreview.Image.Width)
             F.butApply.PerformClick()
         End Using
-        Assert.Equal("zweiter", askin.Skinname)
+        Dim Chosen As String = askin.Skinname
+        askin.Skinname = DefaultSkin
+        Assert.Equal("zweiter", Chosen)
     End Sub
 End Class

@@ -13,7 +13,7 @@ Module acore
     Public Const SoundFilenameExtensions As String = "WAV|MP3|OGG|WMA|MID|S3M|RAW|MOD"
     Public Const PlaylistFilenameExtensions As String = "M3U|PLS|WPL|XSPF|TXT"
 
-    Public Const PlaylistDialogFilter As String = "Alle Playlisten | *.M3U;*.PLS;*.WPL;*.XSPF;*.TXT"
+    Public Const PlaylistDialogFilter As String = "Alle Playlisten | *.M3U;*.PLS;*.WPL;*.XSPF;*.TXT;*.m3u;*.pls;*.wpl;*.xspf;*.txt"
     Public Const MediaDialogFilter As String = "Alle Dateien | *.*"
 #End Region
 

@@ -48,7 +48,7 @@ Public Class frmSkins
             Dim CurrentPath As String = ahelp.GetPath(Infos.InfoFile, False)
             Try
                 If Infos.PreviewPicture > "" Then
-                    Me.picPreview.Image = New Bitmap(CurrentPath & Infos.PreviewPicture)
+                    Me.picPreview.Image = New Bitmap(Replace(CurrentPath & Infos.PreviewPicture, "\", IO.Path.DirectorySeparatorChar))
                     ' The box takes the image size first, because centring uses the box size.
                     Me.picPreview.Width = Me.picPreview.Image.Width
                     Me.picPreview.Height = Me.picPreview.Image.Height

@@ -134,6 +134,12 @@ Namespace FMOD
         Private myTags As New Global.System.Collections.Generic.List(Of TAG)
         Private myTagsRead As Integer = 0
 
+        Friend ReadOnly Property Failed As Boolean
+            Get
+                Return myOpenState = OPENSTATE.ERROR
+            End Get
+        End Property
+
         Friend Function OpenWav(ByVal name As String) As RESULT
             If Not Global.System.IO.File.Exists(name) Then Return RESULT.ERR_FILE_NOTFOUND
             Using r As New Global.System.IO.BinaryReader(Global.System.IO.File.OpenRead(name))
@@ -270,7 +276,8 @@ Namespace FMOD
 
         Public Function isPlaying(ByRef isplayingvalue As Boolean) As RESULT
             If myStopped Then Return RESULT.ERR_INVALID_HANDLE
-            isplayingvalue = Not (mySound.LengthMs >= 0 AndAlso Position() >= mySound.LengthMs)
+            'Ein Netstream, der nicht geöffnet werden konnte, spielt nicht.
+            isplayingvalue = Not (mySound.Failed OrElse (mySound.LengthMs >= 0 AndAlso Position() >= mySound.LengthMs))
             Return RESULT.OK
         End Function
 
