@@ -8,11 +8,6 @@ Public Class CollectionsTests
     Private Shared ReadOnly Forms As Global.audia7.My.MyProject.MyForms = Global.audia7.My.MyProject.Forms
     Private ReadOnly Dir As String = NewCore()
 
-    Public Sub New()
-        Directory.CreateDirectory(Path.Combine(Dir, "skins", DefaultSkin))
-        Skinname = DefaultSkin
-    End Sub
-
     Private Function Wavs(ByVal ParamArray Names() As String) As String()
         Return Names.Select(Function(N) MakeWav(Path.Combine(Dir, N & ".wav"), 1000)).ToArray()
     End Function

@@ -8,13 +8,6 @@ Public Class DialogsTests
 
     Private Shared ReadOnly Forms As Global.audia7.My.MyProject.MyForms = Global.audia7.My.MyProject.Forms
 
-    Private Shared Function NewCoreWithSkin() As String
-        Dim tDir As String = NewCore()
-        Directory.CreateDirectory(Path.Combine(tDir, "skins", DefaultSkin))
-        Skinname = DefaultSkin
-        Return tDir
-    End Function
-
     <Fact>
     Public Sub SettingsDialog_OpacityAndTopMostAreKeptInSettingsIni()
         NewCore()
@@ -38,7 +31,7 @@ Public Class DialogsTests
 
     <Fact>
     Public Sub Console_TypedCommandRuns_UnknownOneIsLogged_LiveStateFills()
-        NewCoreWithSkin()
+        NewCore()
         EnableConsole = True
         Dim C As frmConsole = Forms.frmConsole
         Try
@@ -61,7 +54,7 @@ Public Class DialogsTests
 
     <Fact>
     Public Sub Notifier_ShowsTheTitleAndHides_InfoOpensAndCloses()
-        Dim tDir As String = NewCoreWithSkin()
+        Dim tDir As String = NewCore()
         Dim N As frmNotifier = Forms.frmNotifier
         Assert.True(PlayMedium(LoadMedium(MakeWav(Path.Combine(tDir, "a.wav"), 5000, "Titel", "Band"))))
         Assert.True(N.Visible)
@@ -84,7 +77,7 @@ Public Class DialogsTests
 
     <Fact>
     Public Sub FolderHelpAndBuyLinks_HandTheRightTargetToXdgOpen()
-        Dim tDir As String = NewCoreWithSkin()
+        Dim tDir As String = NewCore()
         Language = "German"
         Dim tLog As String = Path.Combine(tDir, "xdg-open.log")
         File.WriteAllText(Path.Combine(tDir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & tLog & "'" & vbLf)

@@ -6,12 +6,6 @@ Public Class PlaybackJobsTests
 
     Private Shared ReadOnly Forms As Global.audia7.My.MyProject.MyForms = Global.audia7.My.MyProject.Forms
 
-    Private Function NewSkinCore() As String
-        Dim tDir As String = NewCore()
-        Directory.CreateDirectory(Path.Combine(tDir, "skins", askin.Skinname)) 'ExecScriptCommand wechselt dorthin
-        Return tDir
-    End Function
-
     Private Function Wav(ByVal Dir As String, ByVal Name As String, Optional ByVal LengthMs As Integer = 5000) As String
         Return MakeWav(Path.Combine(Dir, Name), LengthMs)
     End Function
@@ -66,7 +60,7 @@ Public Class PlaybackJobsTests
 
     <Fact>
     Public Sub TheSkinAndMenuCommandsDriveThePlaylist()
-        Dim tDir As String = NewSkinCore()
+        Dim tDir As String = NewCore()
         acore.QuickplayFilelist({Wav(tDir, "1.wav"), Wav(tDir, "2.wav"), Wav(tDir, "3.wav")})
 
         askin.ExecScriptCommand("Pause()")
@@ -126,7 +120,7 @@ Public Class PlaybackJobsTests
 
     <Fact>
     Public Sub TheVolumeMenuItemsMuteAndTheVolumeBarSetTheVolume()
-        Dim tDir As String = NewSkinCore()
+        Dim tDir As String = NewCore()
         acore.QuickplayFilelist({Wav(tDir, "v.wav")})
 
         Forms.frmMenu.Volume3ToolStripMenuItem.PerformClick()

@@ -4,7 +4,7 @@ Imports System.Text
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Shared set-up for the tests: acore's state as acore.Start builds it, without timers or forms,
+''' Shared set-up for the tests: acore's state as acore.Start builds it (with an empty default skin folder), without timers or forms,
 ''' and small WAV files (8 kHz, mono, 8 bit) with INAM/IART tags.
 ''' </summary>
 Friend Module TestSupport
@@ -13,6 +13,9 @@ Friend Module TestSupport
         Dim tDir As String = Path.Combine(Path.GetTempPath(), "audia7test_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(tDir)
         acore.AppPath = tDir
+        'askin.ExecScriptCommand wechselt in den Ordner des Skins
+        Directory.CreateDirectory(Path.Combine(tDir, "skins", askin.DefaultSkin))
+        askin.Skinname = askin.DefaultSkin
         afi.Start()
         acore.Media = New List(Of acore.sMedium)
         acore.Portables = New List(Of acore.sPortable)
