@@ -31,6 +31,19 @@ Public Class PlaybackTests
     End Sub
 
     <Fact>
+    Public Sub GoingForwardWhilePausedStartsTheNextTitleFromTheStart()
+        Dim tDir As String = NewCore()
+        acore.QuickplayFilelist({MakeWav(Path.Combine(tDir, "1.wav"), 20000), MakeWav(Path.Combine(tDir, "2.wav"), 8000)})
+        acore.StepForward()
+        acore.PausePlaying()
+        acore.PlaylistForward()
+        Assert.Equal(1, acore.Playlist.CurMediumIndex)
+        Assert.False(acore.IsPaused())
+        Assert.InRange(100 * acore.GetPlayPos() / acore.GetPlayLen(), 0.0F, 100.0F)
+        Assert.InRange(acore.GetPlayPos(), 0.0F, 1.0F)
+    End Sub
+
+    <Fact>
     Public Sub AMissingOrUnsupportedFileIsMarkedAsError()
         Dim tDir As String = NewCore()
         Dim tMissing As Integer = acore.LoadMedium(Path.Combine(tDir, "fehlt.wav"))

@@ -594,6 +594,7 @@ Module acore
         Dim tPlaylistIndex As Integer = PlaylistPosition - 1
 
         If Not (tPlaylistIndex = Playlist.CurMediumIndex) Then
+            StopPlaying()
             PlaylistGoTo(PlaylistPosition, False, True)
         End If
 
