@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 
 ' Playlist-Editor, Medienbibliothek und Favoriten (issue 9): acore wie acore.Start es aufbaut, die Dialoge
-' über ihre Knöpfe und Handler. InputBox und MsgBox beantwortet Answer, sobald sie offen sind.
+' über ihre Knöpfe und Handler. InputBox und MsgBox beantwortet Answer (TestSupport), sobald sie offen sind.
 Public Class CollectionsTests
 
     Private Shared ReadOnly Forms As Global.audia7.My.MyProject.MyForms = Global.audia7.My.MyProject.Forms
@@ -15,25 +15,6 @@ Public Class CollectionsTests
     Private Function Current() As String
         Return Path.GetFileNameWithoutExtension(Media(Playlist.CurMediumID).Filename)
     End Function
-
-    ' Jede nächste modale Frage bekommt den nächsten Text ins Textfeld und wird mit ihrem Standardknopf (OK, Ja) beendet.
-    Private Shared Sub Answer(ByVal ParamArray Texts() As String)
-        Dim tQueue As New Queue(Of String)(Texts)
-        Dim T As New Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               Dim F As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(X) X.Modal AndAlso X.Visible)
-                               If F Is Nothing OrElse F.Tag Is T Then Return
-                               F.Tag = T
-                               Dim tText As String = tQueue.Dequeue()
-                               If tQueue.Count = 0 Then T.Stop()
-                               Dim tAll As New List(Of Control)({F}), i As Integer = 0
-                               Do While i < tAll.Count : tAll.AddRange(tAll(i).Controls.Cast(Of Control)()) : i += 1 : Loop
-                               For Each C In tAll.OfType(Of TextBox)() : C.Text = tText : Next
-                               For Each V In tAll.OfType(Of TreeView)() : V.SelectedNode = V.Nodes(0) : Next
-                               F.AcceptButton.PerformClick()
-                           End Sub
-        T.Start()
-    End Sub
 
     Private Shared Sub Key(ByVal C As Control, ByVal K As Keys)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C, {New KeyEventArgs(K)})

@@ -24,6 +24,35 @@ Public Class PlaylistLibraryTests
     End Sub
 
     <Fact>
+    Public Sub SavedXspfIsInTheXspfNamespaceWithTrackList()
+        Dim Name As String = IO.Path.Combine(Dir, "liste.xspf")
+        Assert.True(SavePlaylist(Name))
+        Dim Doc As New Xml.XmlDocument()
+        Doc.Load(Name)
+        Assert.Equal("http://xspf.org/ns/0/", Doc.DocumentElement.NamespaceURI)
+        Assert.Equal(2, Doc.GetElementsByTagName("trackList")(0).ChildNodes.Count)
+    End Sub
+
+    ' Ein Eintrag, dessen Datei fehlt, wird mit seinem Titel und seiner Länge übergangen.
+    <Fact>
+    Public Sub PlaylistEntryWithMissingFileIsSkippedWithItsTitleAndLength()
+        Dim Eins As String = Files(1), Fehlt As String = IO.Path.Combine(Dir, "fehlt.wav")
+        Dim Lists As New Dictionary(Of String, String) From {
+            {"m3u", "#EXTM3U" & vbCrLf & "#EXTINF:0,Fehlt" & vbCrLf & Fehlt & vbCrLf & Eins},
+            {"pls", "[playlist]" & vbCrLf & "File1=" & Eins & vbCrLf & "File2=" & Fehlt & vbCrLf & "Length2=99" & vbCrLf & "Title2=Fehlt"},
+            {"xspf", "<playlist><trackList><track><title>Fehlt</title><location>file://" & Fehlt & "</location></track>" &
+                     "<track><location>file://" & Eins & "</location></track></trackList></playlist>"}}
+        For Each L In Lists
+            ClearPlaylist()
+            Dim Name As String = IO.Path.Combine(Dir, "fehlt." & L.Key)
+            IO.File.WriteAllText(Name, L.Value)
+            Assert.True(LoadPlaylist(Name), L.Key)
+            Assert.Equal({Eins}, Playlist.colMediaIDs.Select(Function(ID) Media(ID).Filename))
+            Assert.Equal({"", "-1"}, {Media(1).Title, Media(1).PlayLen.ToString()})
+        Next
+    End Sub
+
+    <Fact>
     Public Sub LibraryKeepsMediumWithTitleArtistStars()
         Dim M As acore.sMedium = Media(1)
         M.Title = "Eins" : M.Artist = "A" : M.Stars = 4

@@ -28,6 +28,28 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub LoadSkin_AMissingSkinKeepsTheCurrent_AClickScriptSwitchesToASkinWithoutStartup()
+        Dim Dir As String = NewCore()
+        For Each S In {"eins", "leer"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "skins", S))
+        Next
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "skins", "eins", "startup.as"), String.Join(vbCrLf,
+            "[STARTUP]", "SetWindow(Player)", "CreateObject(Button)", "SetProperty(Button[0].ClickEvent,""LoadSkin(leer)"")"))
+        IO.File.WriteAllText(IO.Path.Combine(Dir, "skins", "leer", "startup.as"), "' kein STARTUP-Abschnitt")
+        Try
+            Assert.True(LoadSkin("eins"))
+            Answer("")
+            Assert.False(LoadSkin("fehlt"))
+            Assert.Equal("eins", Skinname)
+            SkinEvent_Click(Buttons(0), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Assert.Equal("leer", Skinname)
+            Assert.Empty(SkinObjects)
+        Finally
+            Skinname = DefaultSkin
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LoadSettings_ReadsWhatSaveSettingsWrote()
         Dim Dir As String = NewCore()
         IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "skins", "other"))

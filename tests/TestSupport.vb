@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.IO
 Imports System.Text
 
@@ -51,6 +52,25 @@ Friend Module TestSupport
         End Using
         Return FileName
     End Function
+
+    ' Jede nächste modale Frage bekommt den nächsten Text ins Textfeld und wird mit ihrem Standardknopf (OK, Ja) beendet.
+    Public Sub Answer(ByVal ParamArray Texts() As String)
+        Dim tQueue As New Queue(Of String)(Texts)
+        Dim T As New Timer With {.Interval = 100}
+        AddHandler T.Tick, Sub()
+                               Dim F As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(X) X.Modal AndAlso X.Visible)
+                               If F Is Nothing OrElse F.Tag Is T Then Return
+                               F.Tag = T
+                               Dim tText As String = tQueue.Dequeue()
+                               If tQueue.Count = 0 Then T.Stop()
+                               Dim tAll As New List(Of Control)({F}), i As Integer = 0
+                               Do While i < tAll.Count : tAll.AddRange(tAll(i).Controls.Cast(Of Control)()) : i += 1 : Loop
+                               For Each C In tAll.OfType(Of TextBox)() : C.Text = tText : Next
+                               For Each V In tAll.OfType(Of TreeView)() : V.SelectedNode = V.Nodes(0) : Next
+                               F.AcceptButton.PerformClick()
+                           End Sub
+        T.Start()
+    End Sub
 
     ''' <summary>One tick of acore's MainTimer, as the timer would run it.</summary>
     Public Sub MainTimerTick()

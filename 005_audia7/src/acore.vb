@@ -537,7 +537,7 @@ Module acore
     'die Funktion das nächste zu spielen. Ist das Ende der Playliste erreicht, wird 
     'false zurückgegeben, wobei das Missglücken des Abspielvorganges keine Rolle spielt.
     Public Function PlayMedium(ByVal MediumID As Integer) As Boolean
-        If MediumID < 0 Or MediumID > Media.Count Or Media.Count = 0 Then
+        If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
         Else
             Dim tMedium As sMedium = Media(MediumID)
@@ -728,7 +728,7 @@ Module acore
     '   Subs und Functions für das bearbeiten der Playliste.
     Public Function AddToPlaylist(ByVal MediumID As Integer, Optional ByVal UpdateGUI As Boolean = False) As Integer
         'Kontrolle, ob ID gültig ist
-        If MediumID < 0 Or MediumID > Media.Count Or Media.Count = 0 Then
+        If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
             Return -1
         End If
@@ -745,7 +745,7 @@ Module acore
     End Function
 
     Public Function GetPlaylistPosition(ByVal MediumID) As Integer
-        If MediumID < 0 Or MediumID > Media.Count Or Media.Count = 0 Then
+        If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
             Return -1
         End If
@@ -864,14 +864,15 @@ Module acore
         Dim tPath As String = ""
         Caption = ""
         tPath = GetPath(Filename, False)
+        Dim s As System.IO.StreamReader = Nothing
 
         Try
-            Dim s As New System.IO.StreamReader(Filename)
+            s = New System.IO.StreamReader(Filename)
             Do
                 myLine = s.ReadLine()
                 If IsNothing(myLine) Then Exit Do
 
-                If strContains(myLine, "/", CompareMethod.Text) And Not strContains(myLine, "//", CompareMethod.Text) And IO.Path.DirectorySeparatorChar <> "/" Then
+                If Not myLine.StartsWith("#") And strContains(myLine, "/", CompareMethod.Text) And Not strContains(myLine, "//", CompareMethod.Text) And IO.Path.DirectorySeparatorChar <> "/" Then
                     s.Close()
                     Return False
                 End If
@@ -885,7 +886,8 @@ Module acore
                 If (myLine.StartsWith("#") = False) And (Trim(myLine) <> "") Then
                     'Wert auslesen
                     myLine = GetAbsolutFilename(tPath, myLine)
-                    If Not strContains(myLine, "/", CompareMethod.Text) Then
+                    Res = -1
+                    If Not strContains(myLine, "/", CompareMethod.Text) Or (IO.Path.DirectorySeparatorChar = "/" And Not IsURL(myLine)) Then
                         If System.IO.File.Exists(myLine) Then
                             Res = AddToPlaylist(LoadMedium(myLine))
                         End If
@@ -894,7 +896,7 @@ Module acore
                     End If
 
                     If Not (Caption = "") Then
-                        If Media(Playlist.colMediaIDs(Res)).Title = "" Then
+                        If Res >= 0 AndAlso Media(Playlist.colMediaIDs(Res)).Title = "" Then
                             Dim tmpMedium As sMedium = Media(Playlist.colMediaIDs(Res))
                             tmpMedium.Title = Caption
                             Media(Playlist.colMediaIDs(Res)) = tmpMedium
@@ -906,6 +908,7 @@ Module acore
             s.Close()
             Return True
         Catch ex As Exception
+            If s IsNot Nothing Then s.Close()
             Log("Playlist_M3U_Import", Loc("Fehler beim Laden einer Playliste: ") & Filename, True)
             Return False
         End Try
@@ -933,6 +936,7 @@ Module acore
     Public Function Playlist_PLS_Import(ByVal Filename As String) As Boolean
         Dim Res As Integer, myLine, tPath As String
         Dim Caption As String = ""
+        Dim LastIndex As Integer = -1 ' Playlist index of the last File line, -1 when its file was not added
 
         tPath = GetPath(Filename, False)
 
@@ -945,19 +949,20 @@ Module acore
                 If myLine.StartsWith("File") Then
                     myLine = Mid(myLine, InStr(myLine, "=") + 1)
                     myLine = GetAbsolutFilename(tPath, myLine)
+                    LastIndex = -1
 
-                    If Not strContains(myLine, "/", CompareMethod.Text) Then
+                    If Not strContains(myLine, "/", CompareMethod.Text) Or (IO.Path.DirectorySeparatorChar = "/" And Not IsURL(myLine)) Then
                         If System.IO.File.Exists(myLine) Then
-                            AddToPlaylist(LoadMedium(myLine))
+                            LastIndex = AddToPlaylist(LoadMedium(myLine))
                         End If
                     Else
-                        AddToPlaylist(LoadMedium(myLine))
+                        LastIndex = AddToPlaylist(LoadMedium(myLine))
                     End If
                 End If
 
                 If myLine.StartsWith("Length") Then
                     Res = Val(Mid(myLine, InStr(myLine, "=") + 1))
-                    If Res > 0 Then
+                    If Res > 0 And LastIndex >= 0 Then
                         Dim tmpMedium As sMedium = Media(Playlist.colMediaIDs(Playlist.colMediaIDs.Count - 1))
                         If tmpMedium.PlayLen = -1 Then
                             tmpMedium.PlayLen = Res
@@ -969,7 +974,7 @@ Module acore
                 If myLine.StartsWith("Title") Then
                     Caption = Mid(myLine, InStr(myLine, "=") + 1)
 
-                    If Not (Caption = "") Then
+                    If Not (Caption = "") And LastIndex >= 0 Then
                         Dim tmpMedium As sMedium = Media(Playlist.colMediaIDs(Playlist.colMediaIDs.Count - 1))
                         If tmpMedium.Title = "" Then
                             tmpMedium.Title = Caption
@@ -1024,7 +1029,7 @@ Module acore
                         Do
                             If xmlRead.Name.ToLower = "src" Then
                                 Dim tmpFilename As String = GetAbsolutFilename(FilePath, xmlRead.Value)
-                                If Not strContains(tmpFilename, "/", CompareMethod.Text) Then
+                                If Not strContains(tmpFilename, "/", CompareMethod.Text) Or (IO.Path.DirectorySeparatorChar = "/" And Not IsURL(tmpFilename)) Then
                                     If System.IO.File.Exists(tmpFilename) Then
                                         AddToPlaylist(LoadMedium(tmpFilename))
                                     End If
@@ -1095,13 +1100,14 @@ Module acore
     End Function
 
     Public Function Playlist_XSPF_Import(ByVal Filename As String) As Boolean
+        Dim xmlRead As Xml.XmlReader = Nothing
         Try
             Dim tNodeName, tLocation, tTitle, tPath As String, tRes As Integer
             tNodeName = ""
             tTitle = ""
             tPath = GetPath(Filename, False)
 
-            Dim xmlRead As Xml.XmlReader = Xml.XmlReader.Create(Filename)
+            xmlRead = Xml.XmlReader.Create(Filename)
             Do While xmlRead.Read()
                 If xmlRead.NodeType = Xml.XmlNodeType.Element Then tNodeName = xmlRead.Name.ToLower
 
@@ -1109,14 +1115,15 @@ Module acore
                     'Wert auslesen
                     tLocation = xmlRead.Value
                     If tLocation.ToLower.StartsWith("file:///") Then
-                        'Windows Kodierte Adresse konvertieren
-                        tLocation = Mid(tLocation, 9)
+                        'Windows Kodierte Adresse konvertieren (where "/" is the separator, the path keeps its leading "/")
+                        tLocation = Mid(tLocation, If(IO.Path.DirectorySeparatorChar = "/", 8, 9))
                         tLocation = Replace(tLocation, "/", IO.Path.DirectorySeparatorChar)
                         tLocation = Replace(tLocation, "%20", " ")
                     End If
 
                     tLocation = GetAbsolutFilename(tPath, tLocation)
-                    If Not strContains(tLocation, "/", CompareMethod.Text) Then
+                    tRes = -1
+                    If Not strContains(tLocation, "/", CompareMethod.Text) Or (IO.Path.DirectorySeparatorChar = "/" And Not IsURL(tLocation)) Then
                         If System.IO.File.Exists(tLocation) Then
                             tRes = AddToPlaylist(LoadMedium(tLocation))
                         End If
@@ -1125,7 +1132,7 @@ Module acore
                     End If
 
                     If Not (tTitle = "") Then
-                        If Media(Playlist.colMediaIDs(tRes)).Title = "" Then
+                        If tRes >= 0 AndAlso Media(Playlist.colMediaIDs(tRes)).Title = "" Then
                             Dim tmpMedium As sMedium = Media(Playlist.colMediaIDs(tRes))
                             tmpMedium.Title = tTitle
                             Media(Playlist.colMediaIDs(tRes)) = tmpMedium
@@ -1143,6 +1150,7 @@ Module acore
             Return True
 
         Catch ex As Exception
+            If xmlRead IsNot Nothing Then xmlRead.Close()
             Log("Playlist_XFPS_Import", Loc("Fehler beim Laden einer Playliste: ") & Filename, True)
             Return False
         End Try
@@ -1156,10 +1164,10 @@ Module acore
 
             Dim tLocation As String
             xmlWrite.WriteStartDocument()
-            xmlWrite.WriteStartElement("playlist")
+            xmlWrite.WriteStartElement("playlist", "http://xspf.org/ns/0/")
             xmlWrite.WriteAttributeString("version", "1")
-            xmlWrite.WriteAttributeString("xlmns", "http://xspf.org/ns/0/")
-            xmlWrite.WriteStartElement("tracklist")
+            xmlWrite.WriteAttributeString("xmlns", "http://xspf.org/ns/0/")
+            xmlWrite.WriteStartElement("trackList")
 
             For Each Medium In Playlist.colMediaIDs
                 xmlWrite.WriteStartElement("track")
@@ -1174,7 +1182,7 @@ Module acore
                     'Dateiadresse windowsischer Ordnerstruktur in eine UNIX-Ähnliche umwandeln
                     tLocation = Replace(tLocation, "\", "/")
                     tLocation = Replace(tLocation, " ", "%20")
-                    tLocation = "file:///" & tLocation
+                    tLocation = "file:///" & If(IO.Path.DirectorySeparatorChar = "/", Mid(tLocation, 2), tLocation)
                 End If
                 xmlWrite.WriteValue(tLocation)
 
@@ -1205,7 +1213,7 @@ Module acore
                 If IsNothing(myLine) Then Exit Do
                 myLine = GetAbsolutFilename(tPath, myLine)
 
-                If Not strContains(myLine, "/", CompareMethod.Text) Then
+                If Not strContains(myLine, "/", CompareMethod.Text) Or (IO.Path.DirectorySeparatorChar = "/" And Not IsURL(myLine)) Then
                     If System.IO.File.Exists(myLine) Then
                         AddToPlaylist(LoadMedium(myLine))
                     End If
@@ -1627,7 +1635,7 @@ Module acore
     End Function
 
     Public Function GetMediumPlayLen(ByVal MediumID As Integer) As Single
-        If MediumID < 0 Or MediumID > Media.Count Or Media.Count = 0 Then
+        If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
         Else
             Dim tCurMedium As sMedium = Media(MediumID)
@@ -1908,7 +1916,7 @@ Module acore
             If IsURL(tMedium.Filename) = False Then
                 If IO.Path.DirectorySeparatorChar = "/" Then Process.Start("xdg-open", """" & GetPath(Media(MediumID).Filename, False) & """") Else Process.Start(GetPath(Media(MediumID).Filename, False))
                 Threading.Thread.Sleep(350)
-                SendKeys.Send(Media(MediumID).FileTitle)
+                SendKeys.Send(Text.RegularExpressions.Regex.Replace(Media(MediumID).FileTitle, "[+^%~(){}\[\]]", "{$0}")) ' SendKeys' special characters typed as themselves
                 Return True
             End If
         End If
@@ -2060,7 +2068,8 @@ Module acore
         Try
             Dim AppUpdateDir As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), Split As Integer
 
-            Split = InStrRev(RealAppUpdateURL, "/")
+            ' The name after the last / or \ keeps the saved file inside the desktop folder.
+            Split = Math.Max(InStrRev(RealAppUpdateURL, "/"), InStrRev(RealAppUpdateURL, "\"))
             If Split = 0 Then Exit Sub
 
             AppUpdateDir &= "\" & Mid(RealAppUpdateURL, Split + 1)

@@ -66,7 +66,7 @@ Module afi
     End Function
 
     Public Function PlaySound(ByVal MediumID As Long, Optional ByVal ForceNew As Boolean = False) As Boolean
-        If (MediumID < 0) Or (MediumID > Media.Count) Or (Media.Count = 0) Then
+        If (MediumID < 0) Or (MediumID >= Media.Count) Or (Media.Count = 0) Then
             Err.Raise(514, , "Invalid MediumID: " + MediumID.ToString)
             Return False
         End If
@@ -76,11 +76,13 @@ Module afi
         ' new stream, so playing it again starts live. A paused stream keeps its sound so it can
         ' resume.
         If IsNothing(MyMedia.FModSound) Or ((MyMedia.MediumType = eMediumTypes.eNetstream) And (IsSoundPaused() = False)) Then 'Create the sound
+            ' The stream that a new one replaces is released.
+            If Not IsNothing(MyMedia.FModSound) Then MyMedia.FModSound.release()
             Dim FSound As New FMOD.Sound()
             If (MyMedia.MediumType = eMediumTypes.eNetstream) Or (MyMedia.MediumType = eMediumTypes.eUndefined) Then
                 ShowNotify(Loc("Buffering..."), 5)
             End If
-            ' NONBLOCKING lets a slow URL open in the background instead of holding up the caller.
+            ' NONBLOCKING opens the stream in the background.
             FRESULT = FSystem.createStream(MyMedia.Filename, MODE.OPENONLY Or MODE.NONBLOCKING Or MODE.ACCURATETIME, FSound)
             If Not (FRESULT = FMOD.RESULT.OK) Then
                 ' Marking the medium as eError makes GetSoundPlayLen return -1 for it.
@@ -89,6 +91,13 @@ Module afi
                 CheckFModError(FRESULT)
                 Return False
             End If
+
+            ' playSound fails on a stream that is still opening, so this waits until it is open or
+            ' has failed.
+            Dim tOpenState As OPENSTATE, tPercentBuffered As UInteger, tStarving As Boolean
+            Do While FSound.getOpenState(tOpenState, tPercentBuffered, tStarving) = FMOD.RESULT.OK AndAlso (tOpenState = OPENSTATE.CONNECTING Or tOpenState = OPENSTATE.LOADING)
+                Threading.Thread.Sleep(10)
+            Loop
 
             MyMedia.FModSound = FSound
             ' An undefined medium that opens counts as a sound file from here on.
@@ -145,7 +154,7 @@ Module afi
     ''' not opened yet. Returns 0 for a net stream already found to have no length.
     ''' </summary>
     Public Function GetSoundPlayLen(ByVal MediumID As Long) As Single
-        If (MediumID < 0) Or (MediumID > Media.Count) Or (Media.Count = 0) Then
+        If (MediumID < 0) Or (MediumID >= Media.Count) Or (Media.Count = 0) Then
             Err.Raise(514, , "Invalid MediumID: " + MediumID.ToString)
             Return Nothing
         End If

@@ -191,7 +191,8 @@ Module ahelp
         If pos = 0 Then pos = InStr(2, myString, Chr(150))
         If pos > 0 Then myString = Mid(myString, pos + 1)
 
-        pos = InStr(1, myString, "-")  'Zweites Trennzeichen
+        ' A second separator counts only after a track number, so "Artist - Title-x" keeps "Title-x".
+        If pos = 0 OrElse IsNumeric(Left(FileTitle, pos - 1)) Then pos = InStr(1, myString, "-") Else pos = 0 'Zweites Trennzeichen
         If pos > 0 Then myString = Mid(myString, pos + 1)
 
         myString = Replace(myString, "_", " ")
@@ -238,7 +239,7 @@ Module ahelp
     Public Function IsPermanent(ByVal Path As String) As Boolean
         If Len(Path) < 3 Then Return False
 
-        Dim Drive = IO.Path.GetPathRoot(Path)
+        Dim Drive = IO.Path.GetPathRoot(Path).ToUpper
         For Each MyDrive As DriveInfo In DriveInfo.GetDrives()
             If MyDrive.Name.ToUpper = Drive Then
                 Return (MyDrive.DriveType = DriveType.Fixed)

@@ -68,6 +68,7 @@ Module askin
 
     Public Function LoadSkin(Optional ByVal mySkinname As String = "") As Boolean ' Benutzt "Skinname" als Skin
         Dim SkinModul As sSkinModul
+        Dim OldSkinname As String = Skinname
 
         ' An empty argument keeps Skinname, which reloads the current skin.
         If mySkinname <> "" Then Skinname = mySkinname
@@ -76,12 +77,14 @@ Module askin
         If My.Computer.FileSystem.DirectoryExists(AppPath & "\" & SkinsDir & "\" & Skinname) = False Then
             Log(Loc("Fehler: Ausgewählter Skin konnte nicht gefunden werden.", -1) & " (" & Skinname & ")", "", False)
             MsgBox(Loc("Fehler: Ausgewählter Skin konnte nicht gefunden werden.", -1))
+            Skinname = OldSkinname
             Return False
         End If
 
         If My.Computer.FileSystem.FileExists(AppPath & "\" & SkinsDir & "\" & Skinname & "\" & "startup.as") = False Then
             Log(Loc("Fehler: Skin-Startdatei konnte nicht gefunden werden.", -1) & " (" & Skinname & ")", "", False)
             MsgBox(Loc("Fehler: Skin-Startdatei konnte nicht gefunden werden.", -1))
+            Skinname = OldSkinname
             Return False
         End If
 
@@ -132,6 +135,7 @@ Module askin
 
     Public Sub ResetSkin() ' Setzt Skin zurück
 
+        If frmAudia.BackgroundImage IsNot Nothing Then frmAudia.BackgroundImage.Dispose()
         frmAudia.BackgroundImage = Nothing
 
         For Each SkinButton As Button In Buttons ' Alle Fensterobjekte löschen
@@ -172,14 +176,16 @@ Module askin
     End Sub
 
     ''' <summary>
-    ''' Runs the lines of one section in order. The section must have at least one line, because the
-    ''' first line is read before the count is checked.
+    ''' Runs the lines of one section in order. A missing section (-1) or one without lines runs
+    ''' nothing.
     ''' </summary>
     Public Sub RunSkinModul(ByVal ModulID As Integer, ByVal Window As Form) ' Führt Modul aus
 
         Dim CurModul As sSkinModul
         Dim CodeLine As String
         Dim LineCnt As Integer = -1
+
+        If ModulID < 0 OrElse SkinModuls(ModulID).ModulCode.Count = 0 Then Exit Sub
 
         Do
 
@@ -725,7 +731,7 @@ Module askin
             Case "END"
 
                 acore.Shutdown()
-                Exit Function
+                Return -1
 
             Case "QUICKPLAY"
 
@@ -1173,10 +1179,12 @@ Module askin
         Dim SkinInfos As sSkinInfos
         SkinInfos = New sSkinInfos
 
+        Dim Reader As XmlReader = Nothing
+
         Try
 
             Dim NodeName As String = ""
-            Dim Reader As XmlReader = XmlReader.Create(Filename)
+            Reader = XmlReader.Create(Filename)
 
             Do While Reader.Read()
 
@@ -1231,6 +1239,7 @@ Module askin
 
         Catch Err As Exception
 
+            If Reader IsNot Nothing Then Reader.Close()
             Log("GetSkinInfos()", Loc("Fehler beim Auslesen von Skin-Informationen.", -1) & " (" & Filename & ")", True)
             ' On error the caller receives a structure whose fields are all Nothing.
             Return Nothing
@@ -1285,16 +1294,18 @@ Module askin
 
         ' The script runs with the object's own parent window, so a WINDOW CLICKEVENT inside it
         ' looks up that window rather than the current one.
-        If Not SkinObject.ClickEvent = "" Then ExecScriptCommand(SkinObjects(ObjectID).ClickEvent, SkinObjects(ObjectID).ParentWindow)
+        ' The click script may load another skin, which replaces SkinObjects, so only the copy in
+        ' SkinObject is used from here on.
+        If Not SkinObject.ClickEvent = "" Then ExecScriptCommand(SkinObject.ClickEvent, SkinObject.ParentWindow)
 
         ' ObjectType holds the upper-case name given to CreateObject, and GUILink is stored
         ' upper-case. That is why these plain comparisons match.
-        If SkinObjects(ObjectID).ObjectType = "SKINPROGRESSBAR" And SkinObjects(ObjectID).GUILink = "VOLUME" Then SetVolume(SkinObjects(ObjectID).ObjectReference.Value)
+        If SkinObject.ObjectType = "SKINPROGRESSBAR" And SkinObject.GUILink = "VOLUME" Then SetVolume(SkinObject.ObjectReference.Value)
 
-        If SkinObjects(ObjectID).ObjectType = "SKINPROGRESSBAR" And SkinObjects(ObjectID).GUILink = "PLAYPOSITION" Then
+        If SkinObject.ObjectType = "SKINPROGRESSBAR" And SkinObject.GUILink = "PLAYPOSITION" Then
             ' This is the inverse of the percent shown in UpdateGUI. For example, a value of 25 on
             ' a 120 s medium seeks to 30 s. Without a known length nothing is sought.
-            If GetPlayLen() > 0 Then SetPlayPos((SkinObjects(ObjectID).ObjectReference.Value / 100) * GetPlayLen())
+            If GetPlayLen() > 0 Then SetPlayPos((SkinObject.ObjectReference.Value / 100) * GetPlayLen())
         End If
 
     End Sub

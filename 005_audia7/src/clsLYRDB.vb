@@ -43,11 +43,11 @@ Public Class clsLYRDB
 		Dim sHello As String
 
 		sHello = ""
-		GetHTTPFile(LYRDB_HELLO, sHello)
+		GetHTTPFile("http://" & LYRDB_HELLO, sHello)
 		GetLyrdbHello = Trim(sHello)
 	End Function
 
-	Public Function LyrdbLookup(ByVal sField As String, ByVal sSearchStr As String, ByRef LastError As String) As Byte
+	Public Function LyrdbLookup(ByVal sField As String, ByVal sSearchStr As String, ByRef LastError As String) As Integer
 		Dim sData As String
 		Dim i As Integer
 		Dim sItemEndPos As Integer
@@ -64,10 +64,11 @@ Public Class clsLYRDB
 
 		sData = CrLfTrim(sData)
 
-		' A reply starting with "error:" goes back through LastError and counts as zero hits.
-		' lItem keeps whatever the previous lookup left in it.
+		' A reply starting with "error:" goes back through LastError and counts as zero hits. The
+		' list is cleared, so Count then returns 0.
 		If Left(sData, 6) = "error:" Then
 			LastError = sData
+			lItem = Nothing
 			Return 0
 		End If
 
@@ -95,8 +96,7 @@ Public Class clsLYRDB
 			End If
 		Next i
 
-		' Returns the number of lines parsed, so three CRLF-separated lines give 3. The Byte
-		' result holds at most 255.
+		' Returns the number of lines parsed, so three CRLF-separated lines give 3.
 		Return UBound(sOutput) + 1
 	End Function
 

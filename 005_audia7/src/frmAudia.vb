@@ -43,7 +43,7 @@ Public Class frmAudia
 				MsgBox(acore.Loc("Der Standard-Skin wurde beschädigt. Bitte installieren Sie das Programm neu.", -1))
 			Else
 				If MsgBox(acore.Loc("Ausgewählter Skin konnte nicht geladen werden. Stattdessen Standard-Skin laden?", -1), _
-				MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, _
+				MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, _
 				acore.Loc("Fehler", -1)) = MsgBoxResult.Yes Then
 					askin.LoadSkin("default")
 				Else

@@ -43,6 +43,7 @@ Public Class frmConsole
 
     Public Sub UpdateSkript()
         Dim i As Integer
+        txtScript.Clear()
         For i = 0 To SkinCode.GetLength(0) - 1
             txtScript.Text &= SkinCode(i) & vbCrLf
         Next

@@ -36,9 +36,9 @@ Public Class frmSkins
             SkinList.Add(SkinInfos)
         Next
 
-        ' Throws when the skins folder has no subfolders. Otherwise it raises
-        ' SelectedIndexChanged, which fills the preview for the first skin.
-        Me.lstSkinnames.SelectedIndex = 0
+        ' With at least one skin this raises SelectedIndexChanged, which fills the preview for the
+        ' first skin.
+        If Me.lstSkinnames.Items.Count > 0 Then Me.lstSkinnames.SelectedIndex = 0
 
     End Sub
 
@@ -57,18 +57,20 @@ Public Class frmSkins
                     Me.picPreview.Image = Nothing
                 End If
 
-                ' This is skipped when the bitmap fails to load, so the previous skin's text
-                ' stays.
                 Me.lblAuthor.Text = Infos.Author
                 Me.lblInfo.Text = Infos.Info
             Catch ex As Exception
-
+                ' A preview that fails to load shows no picture, but this skin's text.
+                Me.picPreview.Image = Nothing
+                Me.lblAuthor.Text = Infos.Author
+                Me.lblInfo.Text = Infos.Info
             End Try
         End If
     End Sub
 
 
     Private Sub NowLoadSkin()
+        If Me.lstSkinnames.SelectedIndex = -1 Then Exit Sub ' no skin in the list
         Dim CurrentPath As String = SkinList(Me.lstSkinnames.SelectedIndex).InfoFile
         CurrentPath = ahelp.GetPath(My.Computer.FileSystem.GetParentPath(CurrentPath), True)
         askin.ExecScriptCommand("LoadSkin(" & CurrentPath & ")", Me)

@@ -36,6 +36,7 @@ Public Class frmSongtext
             Else
                 GetLYRDBItems(ArtistName & "|" & SongTitle, 4, status)
             End If
+            If status <> "" Then MsgBox(status, MsgBoxStyle.Critical, "Error")
         End If
 
         ' The list is cleared only after a successful lookup, so if a lookup fails the previous

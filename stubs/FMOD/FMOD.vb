@@ -122,6 +122,7 @@ Namespace FMOD
         End Function
 
         Public Function playSound(ByVal channelid As CHANNELINDEX, ByVal sound As Sound, ByVal paused As Boolean, ByRef channel As Channel) As RESULT
+            If sound.Opening Then Return RESULT.ERR_NOTREADY 'ein NONBLOCKING geöffneter Netstream, der noch verbindet
             channel = New Channel(sound, paused)
             Return RESULT.OK
         End Function
@@ -139,6 +140,17 @@ Namespace FMOD
                 Return myOpenState = OPENSTATE.ERROR
             End Get
         End Property
+
+        Friend ReadOnly Property Opening As Boolean
+            Get
+                Return myOpenState = OPENSTATE.CONNECTING
+            End Get
+        End Property
+
+        'Der Stand-in hält nach dem Öffnen keine Verbindung und keinen Puffer, es bleibt nichts freizugeben.
+        Public Function release() As RESULT
+            Return RESULT.OK
+        End Function
 
         Friend Function OpenWav(ByVal name As String) As RESULT
             If Not Global.System.IO.File.Exists(name) Then Return RESULT.ERR_FILE_NOTFOUND
