@@ -97,4 +97,28 @@ Public Class ControlsTests
         Assert.Equal({L, L}, Senders)
     End Sub
 
+    <Fact>
+    Public Sub SkinLabel_RaisesTextClickForClicksOnItsText()
+        Dim L = OnForm(Of SkinLabel.SkinLabel)()
+        L.Text = "Titel" : L.TextPosition = New Point(5, 7)
+        Dim Clicks As New List(Of Point)
+        AddHandler L.TextClick, Sub(s, e) Clicks.Add(CType(e, MouseEventArgs).Location)
+        Fire(L.Controls(0), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 2, 3, 0))
+        Assert.Equal({New Point(7, 10)}, Clicks)
+    End Sub
+
+    <Fact>
+    Public Sub SkinLabel_TickerStartsAgainASecondAfterItsPassage()
+        Dim L = OnForm(Of SkinLabel.SkinLabel)()
+        L.Width = 40 : L.Text = "Ein langer Titel"
+        Dim Tick As MethodInfo = GetType(SkinLabel.SkinLabel).GetMethod("TickerTimer_Tick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Do While L.TextPosition.X + L.GetTextWidth > L.Width
+            Tick.Invoke(L, Nothing)
+        Loop
+        Assert.True(L.TextPosition.X < 0)
+        Threading.Thread.Sleep(1100)
+        Tick.Invoke(L, Nothing)
+        Assert.Equal(0, L.TextPosition.X)
+    End Sub
+
 End Class

@@ -48,8 +48,11 @@ Partial Public Class SkinLabel
         myLabel.Text = ""
         myLabel.Font = myFont
         Me.Controls.Add(myLabel)
-        ' The label covers most of the control, so resting on it counts as hovering too.
+        ' The label covers most of the control, so resting on it counts as hovering too, and
+        ' clicking it as clicking the control.
         AddHandler myLabel.MouseHover, AddressOf SkinLabel_MouseHover
+        AddHandler myLabel.MouseClick, AddressOf SkinLabel_MouseClick
+        AddHandler myLabel.MouseDoubleClick, AddressOf SkinLabel_MouseDoubleClick
 
         TickerTimer = New Timer
         ' This timer raises Tick on the UI thread, so the label can be moved directly.
@@ -63,7 +66,7 @@ Partial Public Class SkinLabel
         ' do.
         If myLabel.Text > "" Then
             ' Scrolls only while the label's right edge lies past the control's right edge. Once
-            ' the text fits, ticks leave the label where it is.
+            ' a scrolled text fits, it starts again from the left edge a second later.
             If (myLabel.Location.X + myLabel.Width) > Me.Width Then
                 ' One pixel left per 80 ms tick, about 12.5 pixels a second. A 300 wide label in a
                 ' 200 wide control needs 100 ticks, about 8 seconds, to bring its right edge in.
@@ -73,18 +76,18 @@ Partial Public Class SkinLabel
                     myTickerTime = Now
                 End If
                 Debug.Print(CStr((Now - myTickerTime).Milliseconds))
-                If (Now - myTickerTime).Milliseconds > 1000 Then
-                    MsgBox("Reset!")
-                    myLabel.Location = New Point(0, myLabel.Location.Y)
-                End If
+            ElseIf myLabel.Location.X < 0 AndAlso (Now - myTickerTime).TotalMilliseconds > 1000 Then
+                myLabel.Location = New Point(0, myLabel.Location.Y)
             End If
         End If
     End Sub
 
     ''' <summary>
-    ''' Every click raises both events with the same arguments, TextClick first.
+    ''' Every click raises both events with the same arguments, TextClick first. A click on the
+    ''' inner label is passed on in this control's coordinates.
     ''' </summary>
     Private Sub SkinLabel_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
+        If sender Is myLabel Then e = New MouseEventArgs(e.Button, e.Clicks, e.X + myLabel.Left, e.Y + myLabel.Top, e.Delta)
         RaiseEvent TextClick(Me, e)
         RaiseEvent TextMouseClick(Me, e)
     End Sub
@@ -109,8 +112,10 @@ Partial Public Class SkinLabel
             Return myTextFontname
         End Get
         Set(ByVal Value As String)
+            Dim OldFont As Font = myLabel.Font
             myFont = New Font(Value, myTextFontsize, myTextFontStyle)
             myLabel.Font = myFont
+            If myLabel.Font IsNot OldFont Then OldFont.Dispose()
             myTextFontname = Value
         End Set
     End Property
@@ -125,8 +130,10 @@ Partial Public Class SkinLabel
                 ' The font is built before anything is stored. A size the Font constructor
                 ' rejects, such as 0 or a negative value, leaves the stored size and the label's
                 ' font unchanged.
+                Dim OldFont As Font = myLabel.Font
                 myFont = New Font(myTextFontname, Value, myTextFontStyle)
                 myLabel.Font = myFont
+                If myLabel.Font IsNot OldFont Then OldFont.Dispose()
                 myTextFontsize = Value
             Catch ex As Exception
                 ' Callers get error 513 rather than the Font exception.
@@ -141,8 +148,10 @@ Partial Public Class SkinLabel
             Return myTextFontStyle
         End Get
         Set(ByVal Value As System.Drawing.FontStyle)
+            Dim OldFont As Font = myLabel.Font
             myFont = New Font(myTextFontname, myTextFontsize, Value)
             myLabel.Font = myFont
+            If myLabel.Font IsNot OldFont Then OldFont.Dispose()
             myTextFontStyle = Value
         End Set
     End Property
@@ -197,8 +206,10 @@ Partial Public Class SkinLabel
             Else
                 Try
                     ' If loading fails, the stored path and background keep their previous values.
+                    Dim OldBitmap As Bitmap = myBitmap
                     myBitmap = New Bitmap(Value)
                     Me.BackgroundImage = myBitmap
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     myPicture = Value
                     If myAutoSizeContainer Then
                         Me.Width = Me.BackgroundImage.Width
@@ -270,6 +281,7 @@ Partial Public Class SkinLabel
     End Function
 
     Private Sub SkinLabel_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
+        If sender Is myLabel Then e = New MouseEventArgs(e.Button, e.Clicks, e.X + myLabel.Left, e.Y + myLabel.Top, e.Delta)
         RaiseEvent TextDblClick(Me, e)
         RaiseEvent TextMouseDblClick(Me, e)
     End Sub
