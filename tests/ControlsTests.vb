@@ -75,6 +75,26 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
+    Public Sub SkinButton_StaysDisabledWhenItsKeyClickDisablesIt()
+        Dim B = OnForm(Of SkinButton.SkinButton)()
+        B.SkinPictureFile = Pic(20, 10, Color.Blue)
+        AddHandler B.ButtonClick, Sub(s, e) B.State = SkinButton.SkinButton.eStates.Disabled
+        Fire(B, "OnKeyPress", New KeyPressEventArgs(Chr(Keys.Enter)))
+        Assert.Equal(SkinButton.SkinButton.eStates.Disabled, B.State)
+    End Sub
+
+    <Fact>
+    Public Sub SkinButton_DrawsTextInTheNewFontsize()
+        Dim B = OnForm(Of SkinButton.SkinButton)()
+        B.SkinPictureFile = Pic(60, 30, Color.White)
+        B.Size = New Size(60, 30) : B.ButtonText = "W"
+        Dim Ink = Function(Bm As Bitmap) Enumerable.Range(0, Bm.Width * Bm.Height).Count(Function(I) Bm.GetPixel(I Mod Bm.Width, I \ Bm.Width).GetBrightness < 0.5)
+        Dim Small As Integer = Ink(Drawn(B))
+        B.ButtonTextFontsize = 16
+        Assert.True(Ink(Drawn(B)) > Small)
+    End Sub
+
+    <Fact>
     Public Sub SkinPicture_ClicksOnlyOnOpaquePixels()
         Dim P = OnForm(Of SkinPicture.SkinPicture)()
         P.SkinPictureFile = Pic(20, 10, Color.Blue, 10)

@@ -198,6 +198,8 @@ Public Class SkinButton
                 WaitTime = Now - StartTime
             Loop While WaitTime.Milliseconds <= KeyPressedWaitTime
 
+            ' A ButtonClick handler that disabled the button keeps it disabled.
+            If myState = eStates.Disabled Then Return
             ' After a click, Focused takes precedence over Hovered when focusing is supported.
             If mySupportsFocusing Then
                 myState = eStates.Focused
@@ -313,7 +315,9 @@ Public Class SkinButton
         Set(ByVal value As String)
             myButtonTextFontname = value
             ' A Font cannot be changed, so a new one is built from name, size and style.
+            Dim OldFont As Font = BTFont
             BTFont = New Font(myButtonTextFontname, myButtonTextFontsize, myButtonTextFontStyle)
+            OldFont.Dispose()
             InvalidateMe()
         End Set
     End Property
@@ -327,7 +331,9 @@ Public Class SkinButton
         End Get
         Set(ByVal value As Single)
             Try
-                BTFont = New Font(myButtonTextFontname, myButtonTextFontsize, myButtonTextFontStyle)
+                Dim OldFont As Font = BTFont
+                BTFont = New Font(myButtonTextFontname, value, myButtonTextFontStyle)
+                OldFont.Dispose()
             Catch ex As Exception
                 Err.Raise(513, "SkinButton", "Error: This buttontext-fontsize is invalid: " & value.ToString)
             End Try
@@ -345,7 +351,9 @@ Public Class SkinButton
         End Get
         Set(ByVal value As FontStyle)
             myButtonTextFontStyle = value
+            Dim OldFont As Font = BTFont
             BTFont = New Font(myButtonTextFontname, myButtonTextFontsize, myButtonTextFontStyle)
+            OldFont.Dispose()
             InvalidateMe()
         End Set
     End Property
@@ -406,10 +414,18 @@ Public Class SkinButton
                 Dim intSlashPos As Integer = InStrRev(mySkinPictureFile, ".")
                 If intSlashPos = 0 Then
                     FilenameEnding = ""
+                    mySkinPictureFFile = mySkinPictureFile
                 Else
                     FilenameEnding = Mid(mySkinPictureFile, intSlashPos) 'Globale Variable
                     mySkinPictureFFile = Strings.Left(mySkinPictureFile, intSlashPos - 1) 'Globale Variable
                 End If
+
+                ' The images of a previous file are freed; nothing draws them if this one fails.
+                If myStandardPic IsNot Nothing Then myStandardPic.Dispose()
+                If myFocusedPic IsNot Nothing Then myFocusedPic.Dispose()
+                If myHoveredPic IsNot Nothing Then myHoveredPic.Dispose()
+                If myPressedPic IsNot Nothing Then myPressedPic.Dispose()
+                If myDisabledPic IsNot Nothing Then myDisabledPic.Dispose()
 
                 Try
                     ' The standard image is required. If it fails to load, the file name and size
