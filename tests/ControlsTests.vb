@@ -61,6 +61,23 @@ Public Class ControlsTests
         Assert.Equal(25.0!, PB.Value)
     End Sub
 
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ProgressBar_NotChangeableKeepsValueOnMousePress(ByVal Smooth As Boolean)
+        Dim PB = OnForm(Of SkinProgressBar.SkinProgressBar)()
+        PB.PictureBackground = Pic(120, 10, Color.Blue)
+        PB.Mode = SkinProgressBar.SkinProgressBar.eMode.eHorizontal
+        PB.MinPosition = New Point(10, 5) : PB.MaxPosition = New Point(110, 5)
+        PB.SmoothMoveEnabled = Smooth : PB.IsChangeable = False
+        Dim Changes As Integer = 0
+        AddHandler PB.Change, Sub(s, e, NewValue) Changes += 1
+        Fire(PB, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 35, 5, 0))
+        Fire(PB, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 35, 5, 0))
+        Assert.Equal(0, Changes)
+        Assert.Equal(0.0!, PB.Value)
+    End Sub
+
     <Fact>
     Public Sub SkinButton_FallsBackToStandardPictureAndClicksOnEnter()
         Dim B = OnForm(Of SkinButton.SkinButton)()

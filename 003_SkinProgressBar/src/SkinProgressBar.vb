@@ -34,6 +34,8 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
     Private Sub SkinProgressBar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         ' Only the left button starts a change. Other buttons still raise the click events.
         If Not e.Button = Windows.Forms.MouseButtons.Left Then Exit Sub
+        ' A bar that is not changeable takes no value from the mouse.
+        If Not myIsChangeable Then Exit Sub
 
         IsMouseDown = True
         CalculateChange(New Point(e.X, e.Y))
@@ -56,7 +58,7 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         ' back the Change event for the released position.
         IsMouseDown = False
 
-        If mySmoothMoveEnabled = True Then CalculateChange(New Point(e.X, e.Y))
+        If mySmoothMoveEnabled = True And myIsChangeable Then CalculateChange(New Point(e.X, e.Y))
 
     End Sub
 
@@ -177,7 +179,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
             Try
                 ' An empty path keeps the previous bitmap but clears the stored path.
                 If Not value = "" Then
+                    Dim OldBitmap As Bitmap = myBMForeground
                     myBMForeground = New Bitmap(value)
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     ' The transparency color and flag must be set before the picture path, because
                     ' bitmaps that are already loaded are not reprocessed.
                     If myUseTColor = True Then
@@ -207,7 +211,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         Set(ByVal value As String)
             Try
                 If Not value = "" Then
+                    Dim OldBitmap As Bitmap = myBMBar
                     myBMBar = New Bitmap(value)
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     If myUseTColor = True Then
 
                         myBMBar.MakeTransparent(myTColor)
@@ -230,7 +236,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         Set(ByVal value As String)
             Try
                 If Not value = "" Then
+                    Dim OldBitmap As Bitmap = myBMBackground
                     myBMBackground = New Bitmap(value)
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     If myUseTColor = True Then
 
                         myBMBackground.MakeTransparent(myTColor)
@@ -358,7 +366,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         Set(ByVal value As String)
             Try
                 If Not value = "" Then
+                    Dim OldBitmap As Bitmap = myBMButtonNormal
                     myBMButtonNormal = New Bitmap(value)
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     If myUseTColor = True Then
 
                         myBMButtonNormal.MakeTransparent(myTColor)
@@ -383,7 +393,9 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
         Set(ByVal value As String)
             Try
                 If Not value = "" Then
+                    Dim OldBitmap As Bitmap = myBMButtonHovered
                     myBMButtonHovered = New Bitmap(value)
+                    If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
                     If myUseTColor = True Then
 
                         myBMButtonHovered.MakeTransparent(myTColor)
@@ -414,7 +426,7 @@ Partial Public Class SkinProgressBar : Inherits PictureBox
     Private myVisualStep As Single = -1
     Private myTColor As Color
     Private myUseTColor As Boolean
-    Private myIsChangeable As Boolean
+    Private myIsChangeable As Boolean = True
     Private myMinPosition As Point
     Private myMaxPosition As Point
     Private myReversed As Boolean
