@@ -88,6 +88,8 @@ Public Class SkinPicture
             If Value <> "" Then
                 'Try to load the imagefile
                 Try
+                    ' The previous image goes; a failed load clears the file, so nothing draws it.
+                    If myBitmap IsNot Nothing Then myBitmap.Dispose()
                     myBitmap = New Bitmap(Value)
                     mySkinPictureWidth = myBitmap.Width
                     mySkinPictureHeight = myBitmap.Height
