@@ -18,19 +18,15 @@ Public Class PlaylistLibraryTests
     Public Sub SavedPlaylistLoadsAgain(ByVal Ext As String)
         Dim Name As String = IO.Path.Combine(Dir, "liste." & Ext)
         Assert.True(SavePlaylist(Name))
+        If Ext = "xspf" Then ' im XSPF-Namensraum, mit trackList
+            Dim Doc As New Xml.XmlDocument()
+            Doc.Load(Name)
+            Assert.Equal("http://xspf.org/ns/0/", Doc.DocumentElement.NamespaceURI)
+            Assert.Equal(2, Doc.GetElementsByTagName("trackList")(0).ChildNodes.Count)
+        End If
         ClearPlaylist()
         Assert.True(LoadPlaylist(Name))
         Assert.Equal(Files, Playlist.colMediaIDs.Select(Function(ID) Media(ID).Filename))
-    End Sub
-
-    <Fact>
-    Public Sub SavedXspfIsInTheXspfNamespaceWithTrackList()
-        Dim Name As String = IO.Path.Combine(Dir, "liste.xspf")
-        Assert.True(SavePlaylist(Name))
-        Dim Doc As New Xml.XmlDocument()
-        Doc.Load(Name)
-        Assert.Equal("http://xspf.org/ns/0/", Doc.DocumentElement.NamespaceURI)
-        Assert.Equal(2, Doc.GetElementsByTagName("trackList")(0).ChildNodes.Count)
     End Sub
 
     ' Ein Eintrag, dessen Datei fehlt, wird mit seinem Titel und seiner Länge übergangen.

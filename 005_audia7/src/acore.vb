@@ -1115,7 +1115,8 @@ Module acore
                     'Wert auslesen
                     tLocation = xmlRead.Value
                     If tLocation.ToLower.StartsWith("file:///") Then
-                        'Windows Kodierte Adresse konvertieren (where "/" is the separator, the path keeps its leading "/")
+                        'Windows Kodierte Adresse konvertieren
+                        ' Where "/" is the separator, the path keeps its leading "/".
                         tLocation = Mid(tLocation, If(IO.Path.DirectorySeparatorChar = "/", 8, 9))
                         tLocation = Replace(tLocation, "/", IO.Path.DirectorySeparatorChar)
                         tLocation = Replace(tLocation, "%20", " ")
