@@ -25,7 +25,7 @@ Public Class SkinButton
     Private Const KeyPressedWaitTime As Integer = 60 'Time in ms to keep the image active after a button press using the keybord
 
     Private myState As eStates = eStates.Standard
-    Private mySkinPictureFFile As String = ""
+    Private mySkinPictureBase As String = ""
     Private mySkinPictureFile As String = ""
     Private myTColor As Color = Color.Red
     Private myUseTColor As Boolean = True
@@ -90,7 +90,7 @@ Public Class SkinButton
 
 
 #Region "OnPaint"
-    Private Sub UserControl1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub SkinButton_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim MySkinPic As Bitmap
         With e.Graphics
             ' With no skin file, nothing is drawn.
@@ -115,15 +115,15 @@ Public Class SkinButton
                 mySkinPictureHeight = MySkinPic.Height
 
                 If Not myButtonText = "" Then
-                    Dim myRectange As Rectangle
+                    Dim myRectangle As Rectangle
                     ' PositionChange moves the text 1 pixel right and down, only while pressed.
                     ' The rectangle keeps its full size, so the centre shifts by (1,1).
                     If mySpecialEffect = eSpecialEffects.PositionChange And myState = eStates.Pressed Then
-                        myRectange = New Rectangle(1, 1, Me.Width, Me.Height)
+                        myRectangle = New Rectangle(1, 1, Me.Width, Me.Height)
                     Else
-                        myRectange = New Rectangle(0, 0, Me.Width, Me.Height)
+                        myRectangle = New Rectangle(0, 0, Me.Width, Me.Height)
                     End If
-                    .DrawString(myButtonText, BTFont, BTBrush, myRectange, BTSF)
+                    .DrawString(myButtonText, BTFont, BTBrush, myRectangle, BTSF)
                 End If
             End If
         End With
@@ -411,13 +411,13 @@ Public Class SkinButton
                 ' The path is split at its last dot. For "skins\ok.png" the base is "skins\ok" and
                 ' the ending is ".png", so the hovered image is loaded from
                 ' "skins\ok_hovered.png".
-                Dim intSlashPos As Integer = InStrRev(mySkinPictureFile, ".")
-                If intSlashPos = 0 Then
+                Dim intDotPos As Integer = InStrRev(mySkinPictureFile, ".")
+                If intDotPos = 0 Then
                     FilenameEnding = ""
-                    mySkinPictureFFile = mySkinPictureFile
+                    mySkinPictureBase = mySkinPictureFile
                 Else
-                    FilenameEnding = Mid(mySkinPictureFile, intSlashPos) 'Globale Variable
-                    mySkinPictureFFile = Strings.Left(mySkinPictureFile, intSlashPos - 1) 'Globale Variable
+                    FilenameEnding = Mid(mySkinPictureFile, intDotPos) 'Globale Variable
+                    mySkinPictureBase = Strings.Left(mySkinPictureFile, intDotPos - 1) 'Globale Variable
                 End If
 
                 ' The images of a previous file are freed; nothing draws them if this one fails.
@@ -430,7 +430,7 @@ Public Class SkinButton
                 Try
                     ' The standard image is required. If it fails to load, the file name and size
                     ' are cleared and error 513 is raised before any other state image is tried.
-                    myStandardPic = New Bitmap(mySkinPictureFFile & StandardPicPostfix & FilenameEnding)
+                    myStandardPic = New Bitmap(mySkinPictureBase & StandardPicPostfix & FilenameEnding)
                     ' Transparency is applied once, when the image is loaded. Changing
                     ' TransparencyColor or UseTransparencyColor afterwards only affects the next
                     ' assignment of SkinPictureFile.
@@ -443,12 +443,12 @@ Public Class SkinButton
                     mySkinPictureFile = ""
                     mySkinPictureWidth = 0
                     mySkinPictureHeight = 0
-                    Err.Raise(513, "SkinButton", "Error: Could not load SkinButton-picture: " & mySkinPictureFFile & StandardPicPostfix & FilenameEnding)
+                    Err.Raise(513, "SkinButton", "Error: Could not load SkinButton-picture: " & mySkinPictureBase & StandardPicPostfix & FilenameEnding)
                     Exit Property
                 End Try
 
                 Try
-                    myHoveredPic = New Bitmap(mySkinPictureFFile & HoveredPicPostfix & FilenameEnding)
+                    myHoveredPic = New Bitmap(mySkinPictureBase & HoveredPicPostfix & FilenameEnding)
                     If myUseTColor Then
                         myHoveredPic.MakeTransparent(myTColor)
                     End If
@@ -460,7 +460,7 @@ Public Class SkinButton
                 End Try
 
                 Try
-                    myFocusedPic = New Bitmap(mySkinPictureFFile & FocusedPicPostfix & FilenameEnding)
+                    myFocusedPic = New Bitmap(mySkinPictureBase & FocusedPicPostfix & FilenameEnding)
                     If myUseTColor Then
                         myFocusedPic.MakeTransparent(myTColor)
                     End If
@@ -469,7 +469,7 @@ Public Class SkinButton
                 End Try
 
                 Try
-                    myPressedPic = New Bitmap(mySkinPictureFFile & PressedPicPostfix & FilenameEnding)
+                    myPressedPic = New Bitmap(mySkinPictureBase & PressedPicPostfix & FilenameEnding)
                     If myUseTColor Then
                         myPressedPic.MakeTransparent(myTColor)
                     End If
@@ -478,7 +478,7 @@ Public Class SkinButton
                 End Try
 
                 Try
-                    myDisabledPic = New Bitmap(mySkinPictureFFile & DisabledPicPostfix & FilenameEnding)
+                    myDisabledPic = New Bitmap(mySkinPictureBase & DisabledPicPostfix & FilenameEnding)
                     If myUseTColor Then
                         myDisabledPic.MakeTransparent(myTColor)
                     End If
@@ -561,10 +561,9 @@ Public Class SkinButton
         ' Points inside the control but outside the image are never clickable.
         If X < 0 Or X > MySkinPic.Width - 1 Then Return False
         If Y < 0 Or Y > MySkinPic.Height - 1 Then Return False
-        Dim myColor As Color = MySkinPic.GetPixel(X, Y)
         ' Only fully transparent pixels (alpha 0) are ignored; any partly opaque pixel is
         ' clickable.
-        Return myColor.A <> 0
+        Return MySkinPic.GetPixel(X, Y).A <> 0
     End Function
 
     ''' <summary>
