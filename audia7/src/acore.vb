@@ -143,8 +143,8 @@ Module acore
         Portables = New List(Of sPortable)
         Favorits = New List(Of sFavorit)
         Playlist = Nothing
-        Playlist.CurMediumIndex = -1
-        Playlist.CurMediumID = -1
+        Playlist.CurMediumIndex = IsVoid
+        Playlist.CurMediumID = IsVoid
         Playlist.colMediaIDs = New List(Of Integer)
         Rnd = New Random(Now.Millisecond)
 
@@ -380,7 +380,7 @@ Module acore
         Medium.HasPlayLen = True
 
         Dim tFileExtension As String = GetFilenameExtension(Filename)
-        If IsInStringList(SoundFilenameExtensions, tFileExtension, "|", CompareMethod.Text) Then
+        If IsInStringList(SoundFilenameExtensions, tFileExtension, StandardSeparator, CompareMethod.Text) Then
             Medium.MediumType = eMediumTypes.eSoundfile
         End If
 
@@ -450,13 +450,13 @@ Module acore
         End If
 
         Try
-            Dim mPlFullAdd As Boolean = False
+            Dim AddPlaylists As Boolean = False
             Dim AskedForPlaylists As Boolean = False
 
             Dim tCount As Integer = Playlist.colMediaIDs.Count
             If SilentMode Then
                 AskedForPlaylists = True
-                mPlFullAdd = True
+                AddPlaylists = True
             End If
 
             If Not SilentMode Then
@@ -466,11 +466,11 @@ Module acore
             For Each CurFile In My.Computer.FileSystem.GetFiles(DirPath, FileIO.SearchOption.SearchAllSubDirectories)
                 If IsPlaylist(CurFile) Then
                     If AskedForPlaylists = False Then
-                        mPlFullAdd = (MsgBox(Loc("Es wurde eine Playliste gefunden. Sollen Playlisten berücksichtigt werden?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Loc("Frage")) = MsgBoxResult.Yes)
+                        AddPlaylists = (MsgBox(Loc("Es wurde eine Playliste gefunden. Sollen Playlisten berücksichtigt werden?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Loc("Frage")) = MsgBoxResult.Yes)
                         AskedForPlaylists = True
                     End If
 
-                    If mPlFullAdd Then
+                    If AddPlaylists Then
                         LoadPlaylist(CurFile)
                     End If
 
@@ -564,12 +564,12 @@ Module acore
                 '   Ja: GoTo Play
                 '   Nein: Hinzufügen + GoTo + Play
                 If Not (Playlist.CurMediumID = MediumID) Then
-                    Dim tPlaylistPos As Integer = GetPlaylistPosition(MediumID)
+                    Dim tPlaylistIndex As Integer = GetPlaylistIndex(MediumID)
 
-                    If tPlaylistPos = -1 Then
+                    If tPlaylistIndex = IsVoid Then
                         Call PlaylistGoTo(AddToPlaylist(MediumID) + 1, False, True)
                     Else
-                        Call PlaylistGoTo(tPlaylistPos + 1, False, True)
+                        Call PlaylistGoTo(tPlaylistIndex + 1, False, True)
                     End If
                 End If
                 Playlist.IsForwarding = True
@@ -624,7 +624,7 @@ Module acore
 
     'Stop für alle aktuell laufende Medien. Die Lautstärke wird nicht verändert.
     Public Sub StopPlaying()
-        If Playlist.CurMediumID = -1 Then Exit Sub
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -642,7 +642,7 @@ Module acore
 
     'Setzt den Stummschalten-Status für alle Medien, die laufen und das unterstützen
     Public Sub SetMuteMode(ByVal Mute As Boolean)
-        If Playlist.CurMediumID = -1 Then Exit Sub
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -660,7 +660,7 @@ Module acore
     'Ließt den Stummschalten-Status des aktuell aktiven Mediums aus. Wird kein Medium
     'aktiv wiedergegeben, wird false zurückgeliefert.
     Public Function GetMuteMode() As Boolean
-        If Playlist.CurMediumID = -1 Then Exit Function
+        If Playlist.CurMediumID = IsVoid Then Exit Function
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -683,7 +683,7 @@ Module acore
     Public Function SetVolume(ByVal Volume As Single) As Boolean
         UserVolume = Volume
 
-        If Playlist.CurMediumID = -1 Then Return False
+        If Playlist.CurMediumID = IsVoid Then Return False
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -730,11 +730,9 @@ Module acore
         'Kontrolle, ob ID gültig ist
         If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
-            Return -1
+            Return IsVoid
         End If
 
-        Dim CurMedium As sMedium = Media(MediumID)
-        Media(MediumID) = CurMedium
         Playlist.colMediaIDs.Add(MediumID)
 
         If UpdateGUI Then
@@ -744,10 +742,10 @@ Module acore
         Return Playlist.colMediaIDs.Count - 1
     End Function
 
-    Public Function GetPlaylistPosition(ByVal MediumID) As Integer
+    Public Function GetPlaylistIndex(ByVal MediumID) As Integer
         If MediumID < 0 Or MediumID >= Media.Count Or Media.Count = 0 Then
             Err.Raise(514, , "Invalid MediumID: " & MediumID.ToString)
-            Return -1
+            Return IsVoid
         End If
 
         For i = 0 To Playlist.colMediaIDs.Count - 1
@@ -762,8 +760,8 @@ Module acore
     Public Sub ClearPlaylist()
         StopPlaying()
         Playlist.colMediaIDs.Clear()
-        Playlist.CurMediumID = -1
-        Playlist.CurMediumIndex = -1
+        Playlist.CurMediumID = IsVoid
+        Playlist.CurMediumIndex = IsVoid
 
         askin.UpdateGUI(True, False, False)
     End Sub
@@ -838,12 +836,12 @@ Module acore
         End Select
 
         If Result Then
-            If Playlist.CurMediumID = -1 Or ClearCurrentPlaylist Then
+            If Playlist.CurMediumID = IsVoid Or ClearCurrentPlaylist Then
                 If Playlist.colMediaIDs.Count > 0 Then
                     PlaylistGoTo(1, False, True)
                 Else
-                    Playlist.CurMediumIndex = -1
-                    Playlist.CurMediumID = -1
+                    Playlist.CurMediumIndex = IsVoid
+                    Playlist.CurMediumID = IsVoid
                 End If
             End If
 
@@ -934,7 +932,7 @@ Module acore
     End Function
 
     Public Function Playlist_PLS_Import(ByVal Filename As String) As Boolean
-        Dim Res As Integer, myLine, tPath As String
+        Dim tLength As Integer, myLine, tPath As String
         Dim Caption As String = ""
         Dim LastIndex As Integer = -1 ' Playlist index of the last File line, -1 when its file was not added
 
@@ -961,11 +959,11 @@ Module acore
                 End If
 
                 If myLine.StartsWith("Length") Then
-                    Res = Val(Mid(myLine, InStr(myLine, "=") + 1))
-                    If Res > 0 And LastIndex >= 0 Then
+                    tLength = Val(Mid(myLine, InStr(myLine, "=") + 1))
+                    If tLength > 0 And LastIndex >= 0 Then
                         Dim tmpMedium As sMedium = Media(Playlist.colMediaIDs(Playlist.colMediaIDs.Count - 1))
                         If tmpMedium.PlayLen = -1 Then
-                            tmpMedium.PlayLen = Res
+                            tmpMedium.PlayLen = tLength
                             Media(Playlist.colMediaIDs(Playlist.colMediaIDs.Count - 1)) = tmpMedium
                         End If
                     End If
@@ -1152,7 +1150,7 @@ Module acore
 
         Catch ex As Exception
             If xmlRead IsNot Nothing Then xmlRead.Close()
-            Log("Playlist_XFPS_Import", Loc("Fehler beim Laden einer Playliste: ") & Filename, True)
+            Log("Playlist_XSPF_Import", Loc("Fehler beim Laden einer Playliste: ") & Filename, True)
             Return False
         End Try
     End Function
@@ -1198,7 +1196,7 @@ Module acore
 
             Return True
         Catch ex As Exception
-            Log("Playlist_XFPS_Export", Loc("Fehler beim Speichern einer Playliste: ") & Filename, True)
+            Log("Playlist_XSPF_Export", Loc("Fehler beim Speichern einer Playliste: ") & Filename, True)
             Return False
         End Try
     End Function
@@ -1347,7 +1345,7 @@ Module acore
         Static PortablesUpdate As Boolean = False
         Static GUIReady As Boolean = False
 
-        Dim UpdateGUI As Boolean = False
+        Dim DriveFound As Boolean = False
         Dim NewDrive As Boolean = False
 
         If PortablesUpdate Then Exit Sub
@@ -1355,15 +1353,15 @@ Module acore
         'Entfernte Laufwerke abmelden
         Do
             For Each Portable In Portables
-                UpdateGUI = False
+                DriveFound = False
                 For Each CurDrive In IO.DriveInfo.GetDrives()
                     If CurDrive.Name.ToUpper = Portable.Drive.ToUpper Then
-                        UpdateGUI = True
+                        DriveFound = True
                         Exit For
                     End If
                 Next
 
-                If UpdateGUI = False Then
+                If DriveFound = False Then
                     ShowNotify(Portable.Name & " " & Loc("entfernt."))
                     Portables.Remove(Portable)
                     NewDrive = True
@@ -1376,17 +1374,17 @@ Module acore
         'Neu angeschlossene Laufwerke registrieren
         For Each CurDrive In IO.DriveInfo.GetDrives()
             If CurDrive.DriveType = IO.DriveType.Removable Then
-                UpdateGUI = False
+                DriveFound = False
 
                 'Kontrollieren, ob das Laufwerk bekannt ist
                 For Each Portable In Portables
                     If Portable.Drive.ToUpper = CurDrive.Name.ToUpper Then
-                        UpdateGUI = True
+                        DriveFound = True
                         Exit For
                     End If
                 Next
 
-                If UpdateGUI = False Then
+                If DriveFound = False Then
                     PortablesUpdate = True
                     Dim tPortable As New sPortable
                     tPortable.Drive = CurDrive.Name
@@ -1493,21 +1491,21 @@ Module acore
 
 #Region " Erweiterte Funkionen und Prozeduren "
     Public Sub PlaylistForward()
-        If Playlist.CurMediumID = -1 Then Exit Sub
-        Dim tPlaylistPosition As Integer = Playlist.CurMediumIndex
-        tPlaylistPosition += 1
-        If tPlaylistPosition > Playlist.colMediaIDs.Count - 1 Then tPlaylistPosition = 0
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
+        Dim tPlaylistIndex As Integer = Playlist.CurMediumIndex
+        tPlaylistIndex += 1
+        If tPlaylistIndex > Playlist.colMediaIDs.Count - 1 Then tPlaylistIndex = 0
 
-        PlaylistGoTo(tPlaylistPosition + 1)
+        PlaylistGoTo(tPlaylistIndex + 1)
     End Sub
 
     Public Sub PlaylistBack()
-        If Playlist.CurMediumID = -1 Then Exit Sub
-        Dim tPlaylistPosition As Integer = Playlist.CurMediumIndex
-        tPlaylistPosition -= 1
-        If tPlaylistPosition < 0 Then tPlaylistPosition = Playlist.colMediaIDs.Count - 1
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
+        Dim tPlaylistIndex As Integer = Playlist.CurMediumIndex
+        tPlaylistIndex -= 1
+        If tPlaylistIndex < 0 Then tPlaylistIndex = Playlist.colMediaIDs.Count - 1
 
-        PlaylistGoTo(tPlaylistPosition + 1)
+        PlaylistGoTo(tPlaylistIndex + 1)
     End Sub
 
     Public Sub PlaylistGoTo(ByVal PlaylistPosition As Integer, Optional ByVal ForcePlay As Boolean = False, Optional ByVal ForceDontPlay As Boolean = False)
@@ -1524,7 +1522,7 @@ Module acore
     End Sub
 
     Public Sub RemoveFromPlaylist_ByPosition(ByVal PlaylistPosition As Integer, Optional ByVal DontUpdate As Boolean = False)
-        If Playlist.CurMediumID = -1 Or PlaylistPosition < 1 Or PlaylistPosition > Playlist.colMediaIDs.Count Then
+        If Playlist.CurMediumID = IsVoid Or PlaylistPosition < 1 Or PlaylistPosition > Playlist.colMediaIDs.Count Then
             Err.Raise(514, , "Invalid command / invalid value, Sub RemoveFromPlaylist")
         End If
         Dim PlayCur As Boolean = False
@@ -1542,14 +1540,14 @@ Module acore
         End If
 
         If Playlist.colMediaIDs.Count = 0 Then
-            Playlist.CurMediumIndex = -1
-            Playlist.CurMediumID = -1
+            Playlist.CurMediumIndex = IsVoid
+            Playlist.CurMediumID = IsVoid
         Else
             Playlist.CurMediumID = Playlist.colMediaIDs(Playlist.CurMediumIndex)
         End If
 
         If tIsPlaying Then
-            If Not (Playlist.CurMediumIndex = -1) And (Playlist.colMediaIDs.Count > PlaylistPosition - 1) And PlayCur Then
+            If Not (Playlist.CurMediumIndex = IsVoid) And (Playlist.colMediaIDs.Count > PlaylistPosition - 1) And PlayCur Then
                 PlayMedium_ByPlaylistPosition(Playlist.CurMediumIndex + 1)
             Else
                 Playlist.IsForwarding = False
@@ -1563,7 +1561,7 @@ Module acore
 
     'Ließt die aktuelle Position des laufenden Mediums aus.
     Public Function GetPlayPos() As Single
-        If Playlist.CurMediumID = -1 Then Return -1
+        If Playlist.CurMediumID = IsVoid Then Return -1
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -1581,7 +1579,7 @@ Module acore
 
     'Setzt die aktuelle Position für das laufende Medium.
     Public Function SetPlayPos(ByVal Position As Single) As Single
-        If Playlist.CurMediumID = -1 Then Return -1
+        If Playlist.CurMediumID = IsVoid Then Return -1
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -1598,7 +1596,7 @@ Module acore
     End Function
 
     Public Function StepBack() As Boolean
-        If Playlist.CurMediumID = -1 Then Return False
+        If Playlist.CurMediumID = IsVoid Then Return False
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
 
         If tCurMedium.MediumType = eMediumTypes.eNetstream Then Return False
@@ -1610,14 +1608,14 @@ Module acore
 
         If CurLen = -1 Or CurLen = 0 Then Return False
 
-        CurPos -= 10.0F
+        CurPos -= PosStep
         If CurPos < 0 Then CurPos = 0
 
         Return Not (SetPlayPos(CurPos) = False)
     End Function
 
     Public Function StepForward() As Boolean
-        If Playlist.CurMediumID = -1 Then Return False
+        If Playlist.CurMediumID = IsVoid Then Return False
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
 
         If tCurMedium.MediumType = eMediumTypes.eNetstream Then Return False
@@ -1629,7 +1627,7 @@ Module acore
 
         If CurLen = -1 Or CurLen = 0 Then Return False
 
-        CurPos += 10.0F
+        CurPos += PosStep
         If CurPos > CurLen Then CurPos = CurLen
 
         Return Not (SetPlayPos(CurPos) = False)
@@ -1655,14 +1653,14 @@ Module acore
     End Function
 
     Public Function GetPlayLen() As Single
-        If Playlist.CurMediumID = -1 Then Return -1
+        If Playlist.CurMediumID = IsVoid Then Return -1
 
         Return GetMediumPlayLen(Playlist.CurMediumID)
     End Function
 
     'Pausiert das laufende Medium; Wurde es pausiert, wird es fortgesetzt.
     Public Sub PausePlaying()
-        If Playlist.CurMediumID = -1 Then Exit Sub
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -1679,7 +1677,7 @@ Module acore
 
     'Ist das aktuelle Medium anghalten?
     Public Function IsPaused() As Boolean
-        If Playlist.CurMediumID = -1 Then Return False
+        If Playlist.CurMediumID = IsVoid Then Return False
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -1697,7 +1695,7 @@ Module acore
 
     'Gibt true zurück, wenn das gerade aktive Medium spielt.
     Public Function IsPlaying() As Boolean
-        If Playlist.CurMediumID = -1 Then Exit Function
+        If Playlist.CurMediumID = IsVoid Then Exit Function
 
         Dim tCurMedium As sMedium = Media(Playlist.CurMediumID)
         Select Case tCurMedium.MediumType
@@ -1719,7 +1717,7 @@ Module acore
     End Function
 
     Public Function IsMediaFile(ByVal Filename As String) As Boolean
-        If IsInStringList(SoundFilenameExtensions, GetFilenameExtension(Filename), "|", CompareMethod.Text) Then Return True
+        If IsInStringList(SoundFilenameExtensions, GetFilenameExtension(Filename), StandardSeparator, CompareMethod.Text) Then Return True
         Return False
     End Function
 
@@ -1934,7 +1932,7 @@ Module acore
                 Founds += 1
             End If
         Next
-        If Playlist.CurMediumID = -1 And Founds > 0 Then PlaylistGoTo(1, False, True)
+        If Playlist.CurMediumID = IsVoid And Founds > 0 Then PlaylistGoTo(1, False, True)
         UpdateGUI(False, False, True)
 
         Return Founds
@@ -1960,7 +1958,7 @@ Module acore
                             StopPlaying()
 
                         Case System.Windows.Forms.Keys.MediaPlayPause
-                            If Playlist.CurMediumIndex <> -1 Then
+                            If Playlist.CurMediumIndex <> IsVoid Then
                                 If IsReallyPlaying() Then
                                     PausePlaying()
                                 Else
@@ -1990,7 +1988,7 @@ Module acore
 #End Region
 
     Public Sub AddCurToFavorits()
-        If Playlist.CurMediumID = -1 Then Exit Sub
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
 
         Dim Title As String = Trim( _
             InputBox(Loc("Bitte geben sie den gewünschten Titel an." & vbCr & vbCr & Loc("Es muss ein Titel angegeben werden.")), _
@@ -2010,10 +2008,10 @@ Module acore
 
     Public Sub AppUpdateCheck()
         If Not AllowAppUpdateCheck Then Return
-        Dim PUF As New System.ComponentModel.BackgroundWorker
-        AddHandler PUF.DoWork, AddressOf DownloadAppUpdateInfo
+        Dim UpdateCheckWorker As New System.ComponentModel.BackgroundWorker
+        AddHandler UpdateCheckWorker.DoWork, AddressOf DownloadAppUpdateInfo
 
-        PUF.RunWorkerAsync()
+        UpdateCheckWorker.RunWorkerAsync()
     End Sub
 
     Public Sub DownloadAppUpdateInfo()
@@ -2021,34 +2019,34 @@ Module acore
             If My.Computer.FileSystem.FileExists(AppPath & "\updateinfo.tmp") Then My.Computer.FileSystem.DeleteFile(AppPath & "\updateinfo.tmp")
             My.Computer.Network.DownloadFile(AppUpdateURL, AppPath & "\updateinfo.tmp")
 
-            Dim s As System.IO.StreamReader, NewVersion As Integer, VersionAdd As String, DownloadUpdateURL As String
+            Dim s As System.IO.StreamReader, NewVersion As Integer, NewVersionName As String, DownloadUpdateURL As String
 
             Try
                 s = New System.IO.StreamReader(AppPath & "\updateinfo.tmp")
                 NewVersion = Val(s.ReadLine)
-                VersionAdd = s.ReadLine
+                NewVersionName = s.ReadLine
                 DownloadUpdateURL = s.ReadLine
                 s.Close()
                 My.Computer.FileSystem.DeleteFile(AppPath & "\updateinfo.tmp")
 
                 If NewVersion > 0 Then
                     If NewVersion > VersionBuild Then
-                        Call Log("Global", Loc("Update-Überprüfung: Es ist ein neues Update verfügbar.") & " (" & Version & " -> " & VersionAdd & ")")
+                        Call Log("Global", Loc("Update-Überprüfung: Es ist ein neues Update verfügbar.") & " (" & Version & " -> " & NewVersionName & ")")
                         If MsgBox(Loc("Es ist ein Update auf eine neue Version verfügbar.") & _
                                     vbCr & vbCr & _
                                     Loc("Ihre Version: ") & Version & vbCr & _
-                                    Loc("Verfügbare Version: ") & VersionAdd & vbCr & vbCr & _
+                                    Loc("Verfügbare Version: ") & NewVersionName & vbCr & vbCr & _
                                     Loc("Soll das Update heruntergeladen werden?"), _
                                     MsgBoxStyle.Information Or MsgBoxStyle.YesNo, _
                                     Loc("Update verfügbar")) = MsgBoxResult.Yes _
                         Then
-                            Call Log("Global", Loc("Update-Überprüfung: Versuche, Update herunter zu laden.") & " (" & VersionAdd & ")")
+                            Call Log("Global", Loc("Update-Überprüfung: Versuche, Update herunter zu laden.") & " (" & NewVersionName & ")")
 
-                            Dim PUF As New System.ComponentModel.BackgroundWorker
-                            AddHandler PUF.DoWork, AddressOf DownloadAppUpdate
+                            Dim UpdateDownloadWorker As New System.ComponentModel.BackgroundWorker
+                            AddHandler UpdateDownloadWorker.DoWork, AddressOf DownloadAppUpdate
                             RealAppUpdateURL = DownloadUpdateURL
 
-                            PUF.RunWorkerAsync()
+                            UpdateDownloadWorker.RunWorkerAsync()
                         End If
                     Else
                         Call Log("Global", Loc("Update-Überprüfung: Programm ist auf dem neuesten Stand.") & " (" & Version & ")")
@@ -2067,18 +2065,18 @@ Module acore
 
     Public Sub DownloadAppUpdate()
         Try
-            Dim AppUpdateDir As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), Split As Integer
+            Dim UpdateFilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), NamePos As Integer
 
             ' The name after the last / or \ keeps the saved file inside the desktop folder.
-            Split = Math.Max(InStrRev(RealAppUpdateURL, "/"), InStrRev(RealAppUpdateURL, "\"))
-            If Split = 0 Then Exit Sub
+            NamePos = Math.Max(InStrRev(RealAppUpdateURL, "/"), InStrRev(RealAppUpdateURL, "\"))
+            If NamePos = 0 Then Exit Sub
 
-            AppUpdateDir &= "\" & Mid(RealAppUpdateURL, Split + 1)
-            If My.Computer.FileSystem.FileExists(AppUpdateDir) Then My.Computer.FileSystem.DeleteFile(AppUpdateDir)
+            UpdateFilePath &= "\" & Mid(RealAppUpdateURL, NamePos + 1)
+            If My.Computer.FileSystem.FileExists(UpdateFilePath) Then My.Computer.FileSystem.DeleteFile(UpdateFilePath)
 
-            My.Computer.Network.DownloadFile(RealAppUpdateURL, AppUpdateDir)
+            My.Computer.Network.DownloadFile(RealAppUpdateURL, UpdateFilePath)
             MsgBox(Loc("Das Update wurde erfolgreich heruntergeladen und unter folgendem Ziel gespeichert:") & vbCr & vbCr & _
-                   AppUpdateDir & vbCr & vbCr & _
+                   UpdateFilePath & vbCr & vbCr & _
                    Loc("Bitte beenden Sie") & " " & Application.ProductName & " " & Loc("und führen Sie das Update aus."), _
                    MsgBoxStyle.Information, _
                    Loc("Update herunter geladen"))
@@ -2086,7 +2084,7 @@ Module acore
             Call Log("Global", Loc("Update wurde erfolgreich herunter geladen"))
 
         Catch ex As Exception
-            'Ignore Error / Unable to download updatecheck file
+            'Ignore Error / Unable to download update file
             Exit Sub
         End Try
     End Sub

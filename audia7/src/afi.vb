@@ -289,7 +289,7 @@ Module afi
 
         Dim numtags As Long, numtagsupdated As Long
         Dim soundtagfield As String
-        Dim soundtagdatatype As String
+        Dim soundtagvalue As String
         Dim i As Integer
         Dim tag As FMOD.TAG
         Dim frequency As Integer, channels As Integer
@@ -322,22 +322,22 @@ Module afi
                     ' stream is used as its title.
                     soundtagfield = tag.name.ToUpper
 
-                    soundtagdatatype = ReadTagString(tag)
+                    soundtagvalue = ReadTagString(tag)
 
                     Select Case soundtagfield
                         Case "ARTIST", "TPE1"
-                            soundtagdatatype = ReadTagString(tag)
-                            If soundtagdatatype.EndsWith(Chr(0)) Then soundtagdatatype = Left(soundtagdatatype, soundtagdatatype.Length - 1)
-                            soundtagdatatype = soundtagdatatype.Trim
+                            soundtagvalue = ReadTagString(tag)
+                            If soundtagvalue.EndsWith(Chr(0)) Then soundtagvalue = Left(soundtagvalue, soundtagvalue.Length - 1)
+                            soundtagvalue = soundtagvalue.Trim
 
-                            myMedium.Artist = soundtagdatatype
+                            myMedium.Artist = soundtagvalue
                             EditedMedium = True 'Notice that newly added media was changed (tagging)
                         Case "TITLE", "TIT2", "ICY-NAME"
-                            soundtagdatatype = ReadTagString(tag)
-                            If soundtagdatatype.EndsWith(Chr(0)) Then soundtagdatatype = Left(soundtagdatatype, soundtagdatatype.Length - 1)
-                            soundtagdatatype = soundtagdatatype.Trim
+                            soundtagvalue = ReadTagString(tag)
+                            If soundtagvalue.EndsWith(Chr(0)) Then soundtagvalue = Left(soundtagvalue, soundtagvalue.Length - 1)
+                            soundtagvalue = soundtagvalue.Trim
 
-                            myMedium.Title = soundtagdatatype
+                            myMedium.Title = soundtagvalue
                             EditedMedium = True 'Notice that newly added media was changed (tagging)
                         Case "ALBUM"
                         Case "GENRE", "ICY-GENRE"

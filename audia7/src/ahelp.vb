@@ -68,7 +68,7 @@ Module ahelp
     ''' Wraps the list in separators so only whole entries match. "PLS" is searched as "|PLS|" in
     ''' "|M3U|PLS|", so "LS" never matches. Text compare ignores case.
     ''' </summary>
-    Public Function IsInStringList(ByVal StringList As String, ByVal SearchString As String, Optional ByVal Separator As String = "|", Optional ByVal CompareMethod As CompareMethod = CompareMethod.Text) As Boolean
+    Public Function IsInStringList(ByVal StringList As String, ByVal SearchString As String, Optional ByVal Separator As String = StandardSeparator, Optional ByVal CompareMethod As CompareMethod = CompareMethod.Text) As Boolean
         If Not (StringList.StartsWith(Separator)) Then StringList = Separator + StringList
         If Not (StringList.EndsWith(Separator)) Then StringList = StringList + Separator
 
@@ -103,7 +103,7 @@ Module ahelp
     Public Function IsPlaylist(ByVal Filename As String) As Boolean
         Filename = Filename.ToUpper
 
-        Return IsInStringList("M3U|PLS|WPL|XSPF|TXT", GetFilenameExtension(Filename))
+        Return IsInStringList(PlaylistFilenameExtensions, GetFilenameExtension(Filename))
     End Function
 
     Public Function strContains(ByVal SourceString As String, ByVal SearchString As String, Optional ByVal CompareMethod As CompareMethod = CompareMethod.Text) As Boolean
