@@ -46,7 +46,7 @@ Module askin
     Public Const DefaultSkin As String = "default"
     Public Skinname As String = DefaultSkin
     Public Const SkinsDir As String = "skins"
-    Public Const DefautSkinInfoFile As String = "skin.xml"
+    Public Const DefaultSkinInfoFile As String = "skin.xml"
 
     ''' <summary>
     ''' -1 means no STARTUP section has been read.
@@ -222,7 +222,7 @@ Module askin
 
         Dim Value As Single
 
-        Dim FileName As String
+        Dim Arguments As String
 
         Dim SkinObject As sSkinObjectProbs
 
@@ -232,7 +232,7 @@ Module askin
         Dim SkinSkinLabel As SkinLabel.SkinLabel
         Dim SkinSkinProgressBar As SkinProgressBar.SkinProgressBar
 
-        Dim Err As Exception
+        Dim ex As Exception
 
         Dim ArtistName As String
 
@@ -247,9 +247,9 @@ Module askin
 
             Case "SETWINDOW" ' Fenster auswählen
 
-                FileName = ConvertToRealString(ParseMid(ScriptCommand, "(", ")")).ToUpper
+                Arguments = ConvertToRealString(ParseMid(ScriptCommand, "(", ")")).ToUpper
 
-                Select Case FileName
+                Select Case Arguments
 
                     Case "PLAYER"
 
@@ -275,20 +275,20 @@ Module askin
 
                     Case Else
 
-                        Log("ExecScriptCommand", Loc("Fehler: Das Fenster bzw. der Fenstertyp existiert nicht.", -1) & " (" & FileName & ")", True)
+                        Log("ExecScriptCommand", Loc("Fehler: Das Fenster bzw. der Fenstertyp existiert nicht.", -1) & " (" & Arguments & ")", True)
                         Exit Function
 
                 End Select
 
             Case "SETPROPERTY" ' Eigenschaft zuweisen
 
-                FileName = ParseMid(ScriptCommand, "(", ")")
+                Arguments = ParseMid(ScriptCommand, "(", ")")
 
                 ' Parameter 1: Eigenschaft
                 ' Parameter 2: Skript-Modul
 
-                Param1 = ParseLeft(FileName, ",")
-                Param2 = ParseRight(FileName, ",")
+                Param1 = ParseLeft(Arguments, ",")
+                Param2 = ParseRight(Arguments, ",")
 
                 If InStr(Param1, "[") > 0 Then ' Index ist anchegeben: Objekttyp[index].Eigenschaft
 
@@ -554,19 +554,19 @@ Module askin
 
                     End Select
 
-                Catch Err
+                Catch ex
 
-                    Log("ExecScriptCommand", Loc("Fehler bei Wertzuweisung.", -1) & " (" & Err.Message & ")", False)
+                    Log("ExecScriptCommand", Loc("Fehler bei Wertzuweisung.", -1) & " (" & ex.Message & ")", False)
                     Exit Function
 
                 End Try
 
             Case "CREATEOBJECT"
 
-                FileName = ParseMid(ScriptCommand, "(", ")")
+                Arguments = ParseMid(ScriptCommand, "(", ")")
 
-                Param1 = ParseLeft(FileName, ",").ToUpper
-                Param2 = ParseRight(FileName, ",").ToUpper
+                Param1 = ParseLeft(Arguments, ",").ToUpper
+                Param2 = ParseRight(Arguments, ",").ToUpper
 
                 ' Objects are only created when a single argument is given. Anything after a comma
                 ' suppresses creation.
@@ -681,26 +681,26 @@ Module askin
 
             Case "LOADSKIN"
 
-                FileName = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
-                LoadSkin(FileName)
+                Arguments = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
+                LoadSkin(Arguments)
 
             Case "GOTOWEBLINK"
 
-                FileName = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
+                Arguments = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
 
                 ' Only URLs or .htm files are passed to the shell; Mono's Process.Start no longer hands them to xdg-open.
-                If IsURL(FileName) Or GetFilenameExtension(FileName).ToLower = "htm" Then
-                    If IO.Path.DirectorySeparatorChar = "/" Then Process.Start("xdg-open", """" & FileName & """") Else Process.Start(FileName)
+                If IsURL(Arguments) Or GetFilenameExtension(Arguments).ToLower = "htm" Then
+                    If IO.Path.DirectorySeparatorChar = "/" Then Process.Start("xdg-open", """" & Arguments & """") Else Process.Start(Arguments)
                 End If
 
             Case "SEARCHLIBRARY"
 
-                FileName = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
-                SearchLibrary(FileName)
+                Arguments = ConvertToRealString(ParseMid(ScriptCommand, "(", ")"))
+                SearchLibrary(Arguments)
 
             Case "SHOWINFOTOCURRENTARTIST"
 
-                If Not Playlist.CurMediumID = -1 Then
+                If Not Playlist.CurMediumID = IsVoid Then
 
                     ArtistName = Media(Playlist.CurMediumID).Artist ' aktuellen Interpreten einlesen
 
@@ -721,12 +721,12 @@ Module askin
 
             Case "SHOWMEDIUMPROPERTIES"
 
-                frmMedium.LoadMediumProperties(-1) ' Eigenschaften für aktuelles Medium laden
+                frmMedium.LoadMediumProperties(IsVoid) ' Eigenschaften für aktuelles Medium laden
                 frmMedium.Show() ' Eigenschaftsfenster anzeigen
 
             Case "SHOWMEDIUMSTORAGEPLACE"
 
-                ShowMediumStoragePlace(-1) ' Datei anzeigen
+                ShowMediumStoragePlace(IsVoid) ' Datei anzeigen
 
             Case "END"
 
@@ -747,14 +747,14 @@ Module askin
 
             Case "PLAY"
 
-                FileName = ParseMid(ScriptCommand, "(", ")")
+                Arguments = ParseMid(ScriptCommand, "(", ")")
 
-                If FileName = "" Then
+                If Arguments = "" Then
                     ' Playlist positions passed to PlayMedium_ByPlaylistPosition count from 1.
                     ' CurMediumIndex counts from 0, so +1 replays the current medium.
-                    If Not Playlist.CurMediumID = -1 Then PlayMedium_ByPlaylistPosition(Playlist.CurMediumIndex + 1)
+                    If Not Playlist.CurMediumID = IsVoid Then PlayMedium_ByPlaylistPosition(Playlist.CurMediumIndex + 1)
                 Else
-                    ObjectID = Val(FileName)
+                    ObjectID = Val(Arguments)
                     If Not (ObjectID < 1 Or ObjectID > Playlist.colMediaIDs.Count Or Playlist.colMediaIDs.Count = 0) Then PlayMedium_ByPlaylistPosition(ObjectID)
                 End If
 
@@ -851,7 +851,7 @@ Module askin
 
             ' The submenu is filled only for 1 to 50 entries; otherwise it stays empty and
             ' disabled.
-            frmMenu.menGotoMedium.Enabled = If(Playlist.colMediaIDs.Count > 0 And Playlist.colMediaIDs.Count <= 50, True, False)
+            frmMenu.menGotoMedium.Enabled = If(Playlist.colMediaIDs.Count > 0 And Playlist.colMediaIDs.Count <= MaxItemCountInGotoMediumMenu, True, False)
 
             If frmMenu.menGotoMedium.Enabled = True Then
 
@@ -878,11 +878,11 @@ Module askin
 
             Dim CurGUILink As String
             Dim GUIObjectType As String
-            Dim CurProp As String
+            Dim TickerText As String
 
             With frmMenu
 
-                If Not Playlist.CurMediumID = -1 Then
+                If Not Playlist.CurMediumID = IsVoid Then
                     ' Net streams cannot repeat, use intro mode or shuffle, so those modes are
                     ' switched off while one is current.
                     If Media(Playlist.CurMediumID).MediumType = eMediumTypes.eNetstream Then
@@ -904,9 +904,9 @@ Module askin
                     .menShowMediumStoragePlace.Enabled = False
                 End If
 
-                .menPlay.Enabled = Not Playlist.CurMediumID = -1
-                .menStop.Enabled = Not Playlist.CurMediumID = -1
-                .menPause.Enabled = Not Playlist.CurMediumID = -1
+                .menPlay.Enabled = Not Playlist.CurMediumID = IsVoid
+                .menStop.Enabled = Not Playlist.CurMediumID = IsVoid
+                .menPause.Enabled = Not Playlist.CurMediumID = IsVoid
 
                 ' Back and forward need at least two entries.
                 .menBack.Enabled = Playlist.colMediaIDs.Count > 1
@@ -915,9 +915,9 @@ Module askin
 
                 .menMenuPortables.Enabled = Portables.Count > 0
 
-                .menRemoveMedium.Enabled = Not Playlist.CurMediumID = -1
-                .menMediumProperties.Enabled = Not Playlist.CurMediumID = -1
-                .menShowSongtext.Enabled = Not Playlist.CurMediumID = -1
+                .menRemoveMedium.Enabled = Not Playlist.CurMediumID = IsVoid
+                .menMediumProperties.Enabled = Not Playlist.CurMediumID = IsVoid
+                .menShowSongtext.Enabled = Not Playlist.CurMediumID = IsVoid
 
                 .menRepeatMedium.Checked = RepeatMedium
                 .menIntromode.Checked = IntroMode
@@ -953,7 +953,7 @@ Module askin
 
                             Case "SKINPROGRESSBAR"
 
-                                GUIObject.ObjectReference.ShowButton = Not Playlist.CurMediumID = -1
+                                GUIObject.ObjectReference.ShowButton = Not Playlist.CurMediumID = IsVoid
                                 ' VB's And binds tighter than Or. The button shows when the medium
                                 ' is not a net stream or has a tested play length, and in either
                                 ' case is not of type eError.
@@ -981,9 +981,9 @@ Module askin
 
                             Case "SKINLABEL"
 
-                                If Playlist.CurMediumID = -1 Then
+                                If Playlist.CurMediumID = IsVoid Then
 
-                                    CurProp = Loc("Kein Medium geladen - Verwenden Sie Quickplay, um eine Datei wiederzugeben!", -1)
+                                    TickerText = Loc("Kein Medium geladen - Verwenden Sie Quickplay, um eine Datei wiederzugeben!", -1)
 
                                 Else
 
@@ -993,19 +993,19 @@ Module askin
                                     If Not CurPlayLen = -1 Then
                                         ' The play length is taken as minutes here. For example, 4
                                         ' gives "00:04:00", shown as hours and minutes "00:04".
-                                        Dim DurationSpaceTime = New TimeSpan(0, CurPlayLen, 0)
-                                        CurPlayLenString = " [" & Format(Int(DurationSpaceTime.TotalHours), "00") & ":" & Format(DurationSpaceTime.Minutes, "00") & "]"
+                                        Dim PlayLenSpan = New TimeSpan(0, CurPlayLen, 0)
+                                        CurPlayLenString = " [" & Format(Int(PlayLenSpan.TotalHours), "00") & ":" & Format(PlayLenSpan.Minutes, "00") & "]"
                                     End If
 
-                                    CurProp = (Playlist.CurMediumIndex + 1).ToString & ". " & Media(Playlist.CurMediumID).GetBestTitle() & CurPlayLenString
+                                    TickerText = (Playlist.CurMediumIndex + 1).ToString & ". " & Media(Playlist.CurMediumID).GetBestTitle() & CurPlayLenString
 
                                     ' The entry is repeated eleven times with " -- " between
                                     ' copies so the auto ticker has a long text to scroll.
-                                    CurProp = CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp & " -- " & CurProp
+                                    TickerText = TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText & " -- " & TickerText
 
                                 End If
 
-                                GUIObject.ObjectReference.Text = CurProp
+                                GUIObject.ObjectReference.Text = TickerText
 
                                 ' AutoTicker is only set when it is off, to avoid re-triggering it
                                 ' on every update.
@@ -1045,10 +1045,10 @@ Module askin
                         If GUIObject.ObjectType.ToUpper = "SKINBUTTON" Then
 
                             If GUIObject.ObjectReference.Visible Then
-                                ' State 1 is set while no medium is loaded and 0 is restored once
-                                ' one is. It is only assigned when it differs.
-                                If Playlist.CurMediumID = -1 And GUIObject.ObjectReference.State <> CType(1, SkinButton.SkinButton.eStates) Then GUIObject.ObjectReference.State = CType(1, SkinButton.SkinButton.eStates)
-                                If Not Playlist.CurMediumID = -1 And GUIObject.ObjectReference.State = CType(1, SkinButton.SkinButton.eStates) Then GUIObject.ObjectReference.State = CType(0, SkinButton.SkinButton.eStates)
+                                ' Disabled is set while no medium is loaded and Standard is restored
+                                ' once one is. It is only assigned when it differs.
+                                If Playlist.CurMediumID = IsVoid And GUIObject.ObjectReference.State <> SkinButton.SkinButton.eStates.Disabled Then GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Disabled
+                                If Not Playlist.CurMediumID = IsVoid And GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Disabled Then GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Standard
                             End If
 
                         End If
@@ -1057,8 +1057,8 @@ Module askin
 
                         If GUIObject.ObjectType.ToUpper = "SKINBUTTON" Then
 
-                            If Playlist.CurMediumID = -1 And GUIObject.ObjectReference.State <> CType(1, SkinButton.SkinButton.eStates) Then GUIObject.ObjectReference.State = CType(1, SkinButton.SkinButton.eStates)
-                            If Not Playlist.CurMediumID = -1 And GUIObject.ObjectReference.State = CType(1, SkinButton.SkinButton.eStates) Then GUIObject.ObjectReference.State = CType(0, SkinButton.SkinButton.eStates)
+                            If Playlist.CurMediumID = IsVoid And GUIObject.ObjectReference.State <> SkinButton.SkinButton.eStates.Disabled Then GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Disabled
+                            If Not Playlist.CurMediumID = IsVoid And GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Disabled Then GUIObject.ObjectReference.State = SkinButton.SkinButton.eStates.Standard
 
                         Else
 
@@ -1077,7 +1077,7 @@ Module askin
 
         If EnableConsole = True Then frmConsole.UpdateGlobalObs()
 
-        If UpdateInterval = False Then Debug.Print("Update @ " & CStr(Now.ToString))
+        If UpdateInterval = False Then Debug.Print("Update @ " & Now.ToString)
 
     End Sub
 
@@ -1237,7 +1237,7 @@ Module askin
 
             Return SkinInfos
 
-        Catch Err As Exception
+        Catch ex As Exception
 
             If Reader IsNot Nothing Then Reader.Close()
             Log("GetSkinInfos()", Loc("Fehler beim Auslesen von Skin-Informationen.", -1) & " (" & Filename & ")", True)
@@ -1361,33 +1361,23 @@ Module askin
 
             Case "BUTTON"
 
-                Dim SkinButton As Button
-                SkinButton = Buttons(Index)
-                Return SkinButton
+                Return Buttons(Index)
 
             Case "SKINBUTTON"
 
-                Dim SkinSkinButton As SkinButton.SkinButton
-                SkinSkinButton = SkinButtons(Index)
-                Return SkinSkinButton
+                Return SkinButtons(Index)
 
             Case "SKINPICTURE"
 
-                Dim SkinSkinPicture As SkinPicture.SkinPicture
-                SkinSkinPicture = SkinPictures(Index)
-                Return SkinSkinPicture
+                Return SkinPictures(Index)
 
             Case "SKINLABEL"
 
-                Dim SkinSkinLabel As SkinLabel.SkinLabel
-                SkinSkinLabel = SkinLabels(Index)
-                Return SkinSkinLabel
+                Return SkinLabels(Index)
 
             Case "SKINPROGRESSBAR"
 
-                Dim SkinSkinProgressBar As SkinProgressBar.SkinProgressBar
-                SkinSkinProgressBar = SkinProgressBars(Index)
-                Return SkinSkinProgressBar
+                Return SkinProgressBars(Index)
 
             Case Else
 

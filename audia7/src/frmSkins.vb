@@ -18,20 +18,20 @@ Public Class frmSkins
     Dim SkinList As List(Of askin.sSkinInfos)
 
     Private Sub frmSkins_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim DirsDir As New IO.DirectoryInfo(acore.AppPath & "\skins")
+        Dim SkinsFolder As New IO.DirectoryInfo(acore.AppPath & "\skins")
         Dim CurrentItem As IO.DirectoryInfo
         Dim CurrentName As String
         Dim SkinInfos As askin.sSkinInfos
 
         SkinList = New List(Of askin.sSkinInfos)
 
-        For Each CurrentItem In DirsDir.GetDirectories
+        For Each CurrentItem In SkinsFolder.GetDirectories
             SkinInfos = New askin.sSkinInfos
             CurrentName = CurrentItem.Name
-            SkinInfos = askin.GetSkinInfos(acore.AppPath & "\skins\" & CurrentName & "\skin.xml")
+            SkinInfos = askin.GetSkinInfos(acore.AppPath & "\skins\" & CurrentName & "\" & askin.DefaultSkinInfoFile)
             If SkinInfos.Title = "" Then SkinInfos.Title = CurrentName
             ' Preview and apply both derive the skin folder from InfoFile.
-            If SkinInfos.InfoFile = "" Then SkinInfos.InfoFile = acore.AppPath & "\skins\" & CurrentName & "\skin.xml"
+            If SkinInfos.InfoFile = "" Then SkinInfos.InfoFile = acore.AppPath & "\skins\" & CurrentName & "\" & askin.DefaultSkinInfoFile
             Me.lstSkinnames.Items.Add(SkinInfos.Title)
             SkinList.Add(SkinInfos)
         Next
