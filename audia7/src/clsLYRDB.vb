@@ -104,7 +104,7 @@ Public Class clsLYRDB
 		Dim sLyric As String
 
 		sLyric = ""
-		GetHTTPFile("http://www.lyrdb.com/getlyr.php?q=" & sID, sLyric)
+		GetHTTPFile(LYRDB_GETLYR & "?q=" & sID, sLyric)
 		sLyric = CrLfTrim(sLyric)
 
 		' A lyric with no line break left after trimming is treated as not found and returned

@@ -17,7 +17,7 @@ Public Class frmSongtext
 
         ' -1 means no current medium; leaving here skips both the lookup and the info page, so the
         ' browser keeps what it showed before.
-        If Playlist.CurMediumID = -1 Then Exit Sub
+        If Playlist.CurMediumID = IsVoid Then Exit Sub
 
         If LYRDB.ServiceAvailable Then
             Dim status As String = ""
@@ -59,15 +59,13 @@ Public Class frmSongtext
         '4=Suche in Artist und Song
 
         Dim SearchTypeString As String = ""
-        Dim itemID As String = ""
-        Dim OtherSearch As String = SearchString
+        Dim LookupError As String = ""
 
-        ' These strings match the constants in modLyrdb; any other SearchType leaves the string
-        ' empty.
-        If SearchType = 1 Then SearchTypeString = "trackname"
-        If SearchType = 2 Then SearchTypeString = "artist"
-        If SearchType = 3 Then SearchTypeString = "fullt"
-        If SearchType = 4 Then SearchTypeString = "match"
+        ' Any other SearchType leaves the string empty.
+        If SearchType = 1 Then SearchTypeString = LYRDB_TRACKNAME
+        If SearchType = 2 Then SearchTypeString = LYRDB_ARTIST
+        If SearchType = 3 Then SearchTypeString = LYRDB_MATCH_FLEX
+        If SearchType = 4 Then SearchTypeString = LYRDB_MATCH
 
         With LYRDB
 
@@ -76,12 +74,12 @@ Public Class frmSongtext
                 Exit Sub
             End If
             .Agent = "audia7"
-            Dim ErrLng As Boolean = CBool(.LyrdbLookup(SearchTypeString, OtherSearch, itemID))
+            Dim HasHits As Boolean = CBool(.LyrdbLookup(SearchTypeString, SearchString, LookupError))
 
-            ' The list is rebuilt only when the lookup returns True and itemID stays empty; a
-            ' non-empty itemID is passed back as the error message.
-            If Not ErrLng Or (itemID > "") Then
-                If itemID > "" Then ErrorMsg = itemID
+            ' The list is rebuilt only when the lookup finds hits and LookupError stays empty; a
+            ' non-empty LookupError is passed back as the error message.
+            If Not HasHits Or (LookupError > "") Then
+                If LookupError > "" Then ErrorMsg = LookupError
             Else
                 ErrorMsg = Nothing
                 Me.cbResults.Items.Clear()
@@ -113,14 +111,14 @@ Public Class frmSongtext
     End Sub
 
     Private Sub butMore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butMore.Click
-        Me.ExecMyScriptCommand("GoToWeblink(""" & Loc("http://www.lyrdb.com/", -1) & """)")
+        Me.ExecMyScriptCommand("GoToWeblink(""" & Loc(LinkLYRDB, -1) & """)")
     End Sub
 
     Private Sub ExecMyScriptCommand(ByVal ScriptCommand As String)
         ExecScriptCommand(ScriptCommand, Me)
     End Sub
 
-    Private Sub butUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSaveAs.Click
+    Private Sub butSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSaveAs.Click
         Dim SaveFD As New SaveFileDialog
         SaveFD.FileName = CStr(Me.cbResults.SelectedItem)
         SaveFD.Filter = "HTML | *.htm"
@@ -140,7 +138,7 @@ Public Class frmSongtext
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butUpdate.Click
+    Private Sub butUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butUpdate.Click
         UpdateSongtext()
     End Sub
 End Class

@@ -3,7 +3,7 @@ Option Explicit On
 
 Module modLyrdb
     ''' <summary>
-    ''' Search types sent to the service; GetLYRDBItems uses the same values as literals.
+    ''' Search types sent to the service.
     ''' </summary>
     Public Const LYRDB_TRACKNAME As String = "trackname"
     Public Const LYRDB_ARTIST As String = "artist"
