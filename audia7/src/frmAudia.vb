@@ -37,7 +37,7 @@ Public Class frmAudia
 		'Skinling laden
 		If askin.LoadSkin("") = False Then
 			'Wenn der ausgewählte Skin nicht geladen werden kann, Alternativskin(Default) laden
-			If askin.Skinname.ToUpper = "default".ToUpper Then
+			If askin.Skinname.ToUpper = askin.DefaultSkin.ToUpper Then
 				' If the default skin itself fails, there is no fallback, so only a message is
 				' shown.
 				MsgBox(acore.Loc("Der Standard-Skin wurde beschädigt. Bitte installieren Sie das Programm neu.", -1))
@@ -45,7 +45,7 @@ Public Class frmAudia
 				If MsgBox(acore.Loc("Ausgewählter Skin konnte nicht geladen werden. Stattdessen Standard-Skin laden?", -1), _
 				MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, _
 				acore.Loc("Fehler", -1)) = MsgBoxResult.Yes Then
-					askin.LoadSkin("default")
+					askin.LoadSkin(askin.DefaultSkin)
 				Else
 					acore.Shutdown()
 				End If

@@ -7,9 +7,9 @@ Public Class frmConsole
 
     Private Sub frmConsole_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Index 2 is tpSettings; its designer caption is replaced with the file name read below.
-        TabControl.TabPages(2).Text = "settings.ini"
+        TabControl.TabPages(2).Text = SettingsFile
         Try
-            txtSettingsFile.Text = My.Computer.FileSystem.ReadAllText(AppPath & "\settings.ini")
+            txtSettingsFile.Text = My.Computer.FileSystem.ReadAllText(AppPath & "\" & SettingsFile)
         Catch ex As Exception
 
         End Try
@@ -18,7 +18,7 @@ Public Class frmConsole
     Private Sub txtCommand_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCommand.KeyPress
         ' The command goes into the history before it runs, so it is kept even if execution
         ' throws.
-        If CStr(e.KeyChar) = vbCr Then
+        If e.KeyChar = vbCr Then
             lstCommandLog.Items.Add(txtCommand.Text)
             ExecScriptCommand(txtCommand.Text, Nothing)
         End If
@@ -63,7 +63,7 @@ Public Class frmConsole
                 txtGlobalObs.Text &= "Playlist.CurMediumID=" & Playlist.CurMediumID.ToString & vbCrLf
                 txtGlobalObs.Text &= "Playlist.CurMediumIndex=" & Playlist.CurMediumIndex.ToString & vbCrLf
                 ' An ID of -1 means no current medium, so the Media lookups below are skipped.
-                If Playlist.CurMediumID <> -1 Then
+                If Playlist.CurMediumID <> IsVoid Then
                     txtGlobalObs.Text &= "Media(Playlist.CurMediumID).Filename=" & Media(Playlist.CurMediumID).Filename.ToString & vbCrLf
                     txtGlobalObs.Text &= "Media(Playlist.CurMediumID).MediumType=" & Media(Playlist.CurMediumID).MediumType.ToString & vbCrLf
                     txtGlobalObs.Text &= "Media(Playlist.CurMediumID).PlayLen=" & Media(Playlist.CurMediumID).PlayLen.ToString & vbCrLf

@@ -119,7 +119,7 @@ Public Class frmFavorits
 
         ' The target defaults to the current medium's file name. The title defaults to its best
         ' title, or to the target if nothing is current or that title is empty.
-        If acore.Playlist.CurMediumID <> -1 Then
+        If acore.Playlist.CurMediumID <> IsVoid Then
             Dim tmpMedium As acore.sMedium = acore.Media(acore.Playlist.CurMediumID)
             Title = tmpMedium.Filename
         End If
@@ -127,7 +127,7 @@ Public Class frmFavorits
         Dim NewTarget As String = InputBox(acore.Loc("Bitte geben sie die Adresse des gewünschten Ziels an." & vbCr & vbCr & acore.Loc("Es muss ein Ziel angegeben werden.", -1), -1), acore.Loc("Ziel", -1), Title)
         If NewTarget = "" Then Exit Sub
 
-        If acore.Playlist.CurMediumID <> -1 Then
+        If acore.Playlist.CurMediumID <> IsVoid Then
             Dim tmpMedium As acore.sMedium = acore.Media(acore.Playlist.CurMediumID)
             Title = tmpMedium.GetBestTitle
         End If
@@ -154,7 +154,7 @@ Public Class frmFavorits
         End If
     End Sub
 
-    Private Sub lvPlaylist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvFavorits.DoubleClick
+    Private Sub lvFavorits_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvFavorits.DoubleClick
         butPlay_Click(sender, e)
     End Sub
 

@@ -100,7 +100,7 @@ Public Class frmMenu
         menIntromode.Checked = acore.IntroMode Xor True
         acore.IntroMode = menIntromode.Checked
     End Sub
-    Private Sub menPlayFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menPlayDir.Click
+    Private Sub menPlayDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menPlayDir.Click
         ExecMyScriptCommand("QuickplayDir()")
     End Sub
     Private Sub menIncreaseVol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menIncreaseVol.Click
@@ -128,7 +128,7 @@ Public Class frmMenu
     Private Sub menShowPlayer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowPlayer.Click
         ExecMyScriptCommand("ShowPlayer()")
     End Sub
-    Private Sub menArtistInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowArtistInfo.Click
+    Private Sub menShowArtistInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowArtistInfo.Click
         ExecMyScriptCommand("ShowInfoToCurrentArtist()")
     End Sub
     Private Sub menOpenPortable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menOpenPortable.Click
@@ -150,10 +150,10 @@ Public Class frmMenu
                     ' Free space is read once per drive, before any file is copied to it.
                     Dim FreeSpace As Long = ahelp.GetFreeDriveSpace(.Drive)
                     Dim size As Long = 0
-                    ' copycount holds the last playlist index to copy. It starts at the last
+                    ' LastCopyIndex holds the last playlist index to copy. It starts at the last
                     ' entry, so everything is copied when it all fits; an empty playlist gives -1
                     ' and nothing is copied.
-                    Dim copycount As Integer = acore.Playlist.colMediaIDs.Count - 1
+                    Dim LastCopyIndex As Integer = acore.Playlist.colMediaIDs.Count - 1
                     For i As Integer = 0 To acore.Playlist.colMediaIDs.Count - 1
                         If acore.Media(acore.Playlist.colMediaIDs(i)).MediumType = acore.eMediumTypes.eSoundfile Then
                             Dim information As New System.IO.FileInfo(acore.Media(acore.Playlist.colMediaIDs(i)).Filename)
@@ -161,12 +161,12 @@ Public Class frmMenu
                             ' size sums only sound files, while i counts every playlist position.
                             ' When the running total first passes the free space at position i,
                             ' only positions 0 to i-1 fit. Example: 10 MB free and files of 4, 4
-                            ' and 4 MB give 12 MB > 10 at i = 2, so copycount = 1 and two files
+                            ' and 4 MB give 12 MB > 10 at i = 2, so LastCopyIndex = 1 and two files
                             ' are copied.
                             If size > FreeSpace Then
                                 If i = 0 Then
                                     MsgBox(acore.Loc("Der folgende portable Datenträger bietet keinen freien Speicherplatz mehr. Es werden keine Mediendateien kopiert.") & vbCr & vbCr & .Drive & vbCr & "(" & .Name & ")", MsgBoxStyle.Exclamation, acore.Loc("Fehler"))
-                                    copycount = -1
+                                    LastCopyIndex = -1
                                     Exit For
                                 Else
                                     If MsgBox(acore.Loc("Der folgende portable Datenträger bietet nur genug freien Speicherplatz für die ersten ") & " " & i.ToString & " " & acore.Loc("Mediendateien") & "." & vbCr & vbCr & .Drive & vbCr & "(" & .Name & ")" & vbCr & vbCr & acore.Loc("Sollen diese Mediendateien kopiert werden?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, acore.Loc("Fehler")) = MsgBoxResult.No Then
@@ -176,11 +176,11 @@ Public Class frmMenu
                                         If MsgBox(acore.Loc("Der Kopiervorgang für diesen portablen Datenträger wird abgebrochen und stattdessen ggf. mit dem nächsten Datenträger fortgefahren."), MsgBoxStyle.OkCancel Or MsgBoxStyle.Information) = MsgBoxResult.Cancel Then
                                             Exit Sub
                                         End If
-                                        copycount = -1
+                                        LastCopyIndex = -1
                                         Exit For
                                     Else
                                         ' Yes copies the entries before the one that overflowed.
-                                        copycount = i - 1
+                                        LastCopyIndex = i - 1
                                         Exit For
                                     End If
                                 End If
@@ -188,8 +188,8 @@ Public Class frmMenu
                         End If
                     Next
 
-                    ' With copycount = -1 this loop runs zero times.
-                    For i As Integer = 0 To copycount
+                    ' With LastCopyIndex = -1 this loop runs zero times.
+                    For i As Integer = 0 To LastCopyIndex
                         If acore.Media(acore.Playlist.colMediaIDs(i)).MediumType = acore.eMediumTypes.eSoundfile Then
                             Try
                                 ' ThrowException turns a cancel in the copy dialog into an
@@ -215,7 +215,7 @@ Public Class frmMenu
     Private Sub menBuyMusicOnline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menBuyMusicOnline.Click
         ' The link goes through acore.Loc like the menu texts, and its result is placed inside the
         ' quoted argument unchanged.
-        ExecMyScriptCommand("GoToWeblink(""" & acore.Loc("http://www.musicload.de/") & """)")
+        ExecMyScriptCommand("GoToWeblink(""" & acore.Loc(acore.LinkMusicDownload) & """)")
     End Sub
     Private Sub mentxtSearch_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mentxtSearch.GotFocus
         ' The placeholder is cleared on focus, so any earlier query is lost once focus leaves.
@@ -237,11 +237,11 @@ Public Class frmMenu
     End Sub
     'Medienmenü
     Private Sub MediumInOrdnerAnzeigenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowMediumStoragePlace.Click
-        acore.ShowMediumStoragePlace(-1)
+        acore.ShowMediumStoragePlace(acore.IsVoid)
     End Sub
     Private Sub AusPlaylisteEntfernenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menRemoveMedium.Click
         ' -1 means there is no current medium, and nothing is removed.
-        If Not acore.Playlist.CurMediumIndex = -1 Then
+        If Not acore.Playlist.CurMediumIndex = IsVoid Then
             ' The removal call takes a position one higher than CurMediumIndex; index 0 is passed
             ' as 1.
             acore.RemoveFromPlaylist_ByPosition(acore.Playlist.CurMediumIndex + 1, False)
@@ -259,7 +259,7 @@ Public Class frmMenu
     Private Sub menHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menHelp.Click
         ExecMyScriptCommand("ShowHelp()")
     End Sub
-    Private Sub menSongtext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowSongtext.Click
+    Private Sub menShowSongtext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menShowSongtext.Click
         ExecMyScriptCommand("ShowSongtext()")
     End Sub
     Private Sub menStepBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menStepBack.Click

@@ -33,8 +33,8 @@ Public Class frmNotifier
         ' at 5.5 s and the form hides from 6 s.
         If (Now - StartTime).TotalSeconds >= NotifyTime Then
             If (Now - StartTime).TotalSeconds - NotifyFadeOutTime < NotifyTime Then
-                Dim z As Single = ((Now - StartTime).TotalSeconds - NotifyTime) / NotifyFadeOutTime
-                Me.Opacity = MaxOpacity - z - 0
+                Dim FadeProgress As Single = ((Now - StartTime).TotalSeconds - NotifyTime) / NotifyFadeOutTime
+                Me.Opacity = MaxOpacity - FadeProgress
             Else
                 ControlTimer.Enabled = False
                 Me.Hide()

@@ -14,8 +14,8 @@ Public Class frmPlaylist
             If Not Media(Playlist.colMediaIDs(i)).PlayLen = -1 Then
                 ' PlayLen is rounded and used as minutes, so 3 gives 00:03:00, shown as hours and
                 ' minutes as 00:03; 1500 gives 25:00.
-                Dim ptl As New TimeSpan(0, CInt(Media(Playlist.colMediaIDs(i)).PlayLen), 0)
-                lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add(Format(Int(ptl.TotalHours), "00") & ":" & Format(ptl.Minutes, "00"))
+                Dim PlayLenSpan As New TimeSpan(0, CInt(Media(Playlist.colMediaIDs(i)).PlayLen), 0)
+                lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add(Format(Int(PlayLenSpan.TotalHours), "00") & ":" & Format(PlayLenSpan.Minutes, "00"))
             Else
                 lvPlaylist.Items(lvPlaylist.Items.Count - 1).SubItems.Add("??:??")
             End If
@@ -44,7 +44,7 @@ Public Class frmPlaylist
     Private Sub lvPlaylist_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvPlaylist.DoubleClick
         butPlay_Click(sender, e)
     End Sub
-    Private Sub butDelMedium_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRemoveMedium.Click
+    Private Sub butRemoveMedium_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRemoveMedium.Click
         DeleteItems()
     End Sub
     Private Sub lvPlaylist_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lvPlaylist.KeyDown
