@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Linq
 
-' Playlist-Editor, Medienbibliothek und Favoriten (issue 9): acore wie acore.Start es aufbaut, die Dialoge
+' Playlist-Editor, Medienbibliothek und Favoriten: acore wie acore.Start es aufbaut, die Dialoge
 ' über ihre Knöpfe und Handler. InputBox und MsgBox beantwortet Answer (TestSupport), sobald sie offen sind.
 Public Class CollectionsTests
 
@@ -41,7 +41,7 @@ Public Class CollectionsTests
             Key(P.lvPlaylist, Keys.Delete)
             Assert.Equal(2, P.lvPlaylist.Items.Count)
 
-            ' Ab 24 Minuten Länge stand hier eine Ausnahme statt der Länge.
+            ' Auch ab 24 Minuten Länge zeigt die Liste die Länge.
             Dim M As sMedium = Media(Playlist.CurMediumID) : M.PlayLen = 1500 : Media(Playlist.CurMediumID) = M
             P.UpdatePlaylist()
             Assert.Equal("25:00", P.lvPlaylist.Items(1).SubItems(1).Text)
@@ -68,7 +68,7 @@ Public Class CollectionsTests
         Assert.Empty(Playlist.colMediaIDs)
         Search("rock")
         Assert.Equal({0, 2}, Playlist.colMediaIDs)
-        ' Der erste Treffer wird aktuell; ohne ihn warf Entfernen Fehler 514.
+        ' Der erste Treffer wird aktuell, so dass Entfernen danach keinen Fehler 514 wirft.
         Assert.Equal("Rock 1", Current())
         RemoveFromPlaylist_ByPosition(2)
         Assert.Equal({0}, Playlist.colMediaIDs)
@@ -127,7 +127,7 @@ Public Class CollectionsTests
             LoadFavorits()
             Assert.Equal({"Erster", "Neu"}, Favorits.Select(Function(X) X.Title))
 
-            ' Nach dem Löschen aller Favoriten blieben ihre Menüeinträge stehen und warfen beim Klick.
+            ' Nach dem Löschen aller Favoriten bleibt keiner ihrer Menüeinträge stehen.
             F.Update_lvFavorits()
             F.lvFavorits.Items(0).Selected = True : F.lvFavorits.Items(1).Selected = True
             Answer("")

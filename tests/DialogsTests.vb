@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports System.Threading
 
-' Dialoge, Links und portable Datenträger (issue 9). Die Links gehen an xdg-open; hier steht davor auf
+' Dialoge, Links und portable Datenträger. Die Links gehen an xdg-open; hier steht davor auf
 ' PATH ein Skript gleichen Namens, das sein Argument mitschreibt.
 Public Class DialogsTests
 

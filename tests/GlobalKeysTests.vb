@@ -1,4 +1,4 @@
-' Global media keys (issue 4): acore.CheckGlobalKeys asks GetKeyState, which reads the keyboard of the
+' Global media keys: acore.CheckGlobalKeys asks GetKeyState, which reads the keyboard of the
 ' test's X display (xvfb-run); xdotool holds the key. The X server lets go of a key xdotool pressed as soon
 ' as xdotool ends, so the press, the wait and the release run in one xdotool call.
 Public Class GlobalKeysTests

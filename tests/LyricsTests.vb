@@ -1,13 +1,13 @@
 Imports System.Linq
 
-' Song lyrics (frmSongtext, clsLYRDB) and the update check (acore) of issue 7, against the stand-in web server
+' Song lyrics (frmSongtext, clsLYRDB) and the update check (acore), against the stand-in web server
 ' stubs/WebServer, which the test run starts (its host names point at this machine through /etc/hosts).
 Public Class LyricsTests
 
     <Fact>
     Public Sub LookupMatchFindsItemAndGetsItsText()
         Dim L As New clsLYRDB, LastError As String = ""
-        Assert.Equal(1, CInt(L.LyrdbLookup("match", "Paper Lanterns|Harbour Lights", LastError)))
+        Assert.Equal(1, L.LyrdbLookup("match", "Paper Lanterns|Harbour Lights", LastError))
         Assert.Equal("1001", L(0))
         Assert.Equal("Paper Lanterns", L.LyrdbArtist(0))
         Assert.StartsWith("Gulls are counting boats at dawn," & vbCrLf & "the kettle sings", L.GetLyrdbItem(L(0)))
@@ -18,7 +18,7 @@ Public Class LyricsTests
         Dim L As New clsLYRDB, LastError As String = ""
         L.LyrdbLookup("trackname", "harbour lights", LastError)
         Assert.Equal(2, L.Count)
-        Assert.Equal(0, CInt(L.LyrdbLookup("match", "Nobody|No Song", LastError)))
+        Assert.Equal(0, L.LyrdbLookup("match", "Nobody|No Song", LastError))
         Assert.Equal(0, L.Count)
         Assert.Equal("", LastError)
     End Sub

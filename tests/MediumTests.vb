@@ -1,4 +1,4 @@
-' frmMedium (issue 6): the properties window of the current medium (menu Medium > properties).
+' frmMedium: the properties window of the current medium (menu Medium > properties).
 Public Class MediumTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports System.Linq
 
-' Playlists, media library and skin switching on this host's paths (issue 8): acore set up as acore.Start does
+' Playlists, media library and skin switching on this host's paths: acore set up as acore.Start does
 ' (TestSupport.NewCore), with WAV files, playlists and skins in a temp folder with absolute paths.
 Public Class PlaylistLibraryTests
 

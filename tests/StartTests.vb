@@ -1,6 +1,6 @@
 Imports System.Linq
 
-' Der Start (issue 2): der mitgelieferte Standard-Skin (skins/default liegt auch in der Testausgabe) und
+' Der Start: der mitgelieferte Standard-Skin (skins/default liegt auch in der Testausgabe) und
 ' settings.ini, durch askin.LoadSkin und acore.SaveSettings/LoadSettings.
 Public Class StartTests
 

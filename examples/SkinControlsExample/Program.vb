@@ -12,10 +12,10 @@ Module Program
         Button.SkinPictureFile = Pic("button.png")
         AddHandler Button.ButtonClick, Sub(s, e) Shown.Text = "ButtonClick"
 
-        Dim Text As New SkinLabel.SkinLabel With {.Location = New Point(100, 10)}
-        Text.ContainerImage = Pic("label.png")
-        Text.Text = "SkinLabel"
-        AddHandler Text.TextClick, Sub(s, e) Shown.Text = "TextClick"
+        Dim Label As New SkinLabel.SkinLabel With {.Location = New Point(100, 10)}
+        Label.ContainerImage = Pic("label.png")
+        Label.Text = "SkinLabel"
+        AddHandler Label.TextClick, Sub(s, e) Shown.Text = "TextClick"
 
         Dim Picture As New SkinPicture.SkinPicture With {.Location = New Point(10, 50), .Size = New Size(40, 40)}
         Picture.SkinPictureFile = Pic("picture.png")
@@ -30,7 +30,7 @@ Module Program
         AddHandler Bar.Change, Sub(s, e, NewValue) Shown.Text = "Change"
 
         Dim F As New Form With {.Text = "Skin controls", .ClientSize = New Size(260, 160)}
-        F.Controls.AddRange({Button, Text, Picture, Bar, Shown})
+        F.Controls.AddRange({Button, Label, Picture, Bar, Shown})
         Application.Run(F)
     End Sub
 

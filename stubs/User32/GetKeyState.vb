@@ -1,4 +1,4 @@
-' Stand-in for GetKeyState from user32.dll (Windows), which ahelp.vb declared and acore.CheckGlobalKeys calls.
+' Stand-in for GetKeyState from user32.dll (Windows), which acore.CheckGlobalKeys calls.
 ' It reads the X server's keyboard ($DISPLAY) through libX11: a held media key answers -128 (high bit set,
 ' as user32 does), any other key 0; without a display 0. Only the four keys SetGlobalKeys registers are mapped.
 Imports System.Runtime.InteropServices

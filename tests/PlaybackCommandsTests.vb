@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Threading
 
 ''' <summary>Quickplay, the playback commands of skin and menu, and the volume, as the player joins them.</summary>
-Public Class PlaybackJobsTests
+Public Class PlaybackCommandsTests
 
     Private Shared ReadOnly Forms As Global.audia7.My.MyProject.MyForms = Global.audia7.My.MyProject.Forms
 
