@@ -79,6 +79,19 @@ Public Class PlaybackTests
     End Sub
 
     <Fact>
+    Public Sub BackAfterThePlaylistEndedSelectsTheShorterTitleAtItsStart()
+        Dim tDir As String = NewCore()
+        acore.QuickplayFilelist({MakeWav(Path.Combine(tDir, "1.wav"), 100), MakeWav(Path.Combine(tDir, "2.wav"), 300)})
+        acore.PlaylistForward()
+        Thread.Sleep(500)
+        MainTimerTick()
+        Assert.False(acore.IsPlaying())
+        acore.PlaylistBack()
+        Assert.Equal(0, acore.Playlist.CurMediumIndex)
+        Assert.InRange(100 * acore.GetPlayPos() / acore.GetPlayLen(), 0.0F, 100.0F)
+    End Sub
+
+    <Fact>
     Public Sub ANetStreamNobodyAnswersEndsInErrorAndThePlayerMovesOn()
         Dim tDir As String = NewCore()
         Dim tStream As Integer = acore.LoadMedium("http://127.0.0.1:9/stream")

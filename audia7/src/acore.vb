@@ -1324,7 +1324,7 @@ Module acore
                         UpdateRequired = True
                     Else
                         'Ende der Playliste erreicht
-                        Playlist.IsForwarding = False
+                        StopPlaying()
                     End If
                 End If
             End If

@@ -131,13 +131,14 @@ Module afi
         Return True
     End Function
     ''' <summary>
-    ''' Channel is cleared only while it plays. A channel that has ended stays assigned.
+    ''' Stops a channel that still plays. A channel that has ended is released too, so its end
+    ''' position is not read as the position of the next title.
     ''' </summary>
     Public Sub StopSound()
         If IsSoundPlaying() Then
             Channel.stop()
-            Channel = Nothing
         End If
+        Channel = Nothing
     End Sub
 
     Public Function IsSoundPlaying() As Boolean
